@@ -130,7 +130,7 @@ Public Class ClipboardClass
 
 
     '値
-    Default Public ReadOnly Property Value(ByVal x As Integer, ByVal y As Integer) As Object
+    Default Public ReadOnly Property Item(ByVal x As Integer, ByVal y As Integer) As Object
         Get
             Return _Value(x, y)
         End Get

@@ -65,6 +65,7 @@ Public Class DataGridViewMain
         ' 144 / 96 = 45.
         column.Width = 30 * g.DpiX / BASE_DPI
         column.DefaultCellStyle.NullValue = True
+        column.CellTemplate = New CheckBoxCell()
         column.Resizable = DataGridViewTriState.False
         Me.Columns.Add(column)
 
@@ -406,6 +407,7 @@ Public Class DataGridViewMain
     ' ダイアログ キーの処理
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If (keyData And Keys.KeyCode) = Keys.Enter Or (keyData And Keys.KeyCode) = Keys.Tab Then
+            If EditingControl Is Nothing Then SetCurrentCell() : Return True
             Dim Str As String = EditingControl.Text.Trim
 
             '「マルチセット終了」列 かつ 文字列が空 or 「]」ならば
@@ -502,7 +504,7 @@ Public Class DataGridViewMain
             '描画を少し内側にする
             rowHeaderRect.Inflate(-2, -2)
             'インデックス番号を描く
-            TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), e.InheritedRowStyle.Font, rowHeaderRect, e.InheritedRowStyle.ForeColor, TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(), If(e.InheritedRowStyle.Font, Font), rowHeaderRect, If(e.InheritedRowStyle.ForeColor.IsEmpty, ForeColor, e.InheritedRowStyle.ForeColor), TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
         End If
     End Sub
 
@@ -585,6 +587,26 @@ Public Class DataGridViewMain
         End Select
 
         e.ParsingApplied = True
+    End Sub
+
+    ''' <summary>
+    ''' Mono never raises CellParsing, so its rules are applied to the committed value here. They
+    ''' give the same value when applied twice.
+    ''' </summary>
+    Private Sub DataGridViewMain_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellEndEdit
+        Dim args As New DataGridViewCellParsingEventArgs(e.RowIndex, e.ColumnIndex, Convert.ToString(CurrentCell.Value), GetType(String), CurrentCell.InheritedStyle)
+        DataGridViewMain_CellParsing(Me, args)
+        If args.ParsingApplied AndAlso Convert.ToString(CurrentCell.Value) <> args.Value Then CurrentCell.Value = args.Value
+    End Sub
+
+    ''' <summary>
+    ''' Mono leaves NullValue out of the inherited style, so an empty cell shows its column's mark here.
+    ''' </summary>
+    Private Sub DataGridViewMain_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+        If e.Value Is Nothing OrElse IsDBNull(e.Value) Then
+            e.Value = Columns(e.ColumnIndex).DefaultCellStyle.NullValue
+            e.FormattingApplied = True
+        End If
     End Sub
 
     Private Sub DataGridViewMain_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles Me.CellValidating
@@ -1427,4 +1449,18 @@ Public Class DataGridViewMain
         End Set
     End Property
 #End Region
+
+    ''' <summary>
+    ''' Mono reads and paints a check cell from its Value: an empty cell as unchecked and "True" as
+    ''' neither. This cell reads as .NET formats it: empty as the column's NullValue, text as Boolean.
+    ''' </summary>
+    Friend Class CheckBoxCell
+        Inherits DataGridViewCheckBoxCell
+
+        Protected Overrides Function GetValue(ByVal rowIndex As Integer) As Object
+            Dim Value As Object = MyBase.GetValue(rowIndex)
+            If Value Is Nothing OrElse IsDBNull(Value) Then Return OwningColumn.DefaultCellStyle.NullValue
+            Return CBool(Value)
+        End Function
+    End Class
 End Class

@@ -4,7 +4,7 @@ Public Class dlgLicenceKey
 
     Private Sub dlgLicenceKey_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Settings.Instance.ExpandedID = "" Then
-            Me.IntervalDay = Me.TrialTime - DateDiff(DateInterval.Day, KeyModule.ConvertIDtoDate(Settings.Instance.UserID.Substring(3)), Now)
+            Me.IntervalDay = Me.TrialTime - DateDiff(DateInterval.Day, CDate(KeyModule.ConvertIDtoDate(Settings.Instance.UserID.Substring(3))), Now)
 
             Me.lblSentence1.Text = My.Application.Info.ProductName & " をダウンロードいただき誠にありがとうございます。"
 

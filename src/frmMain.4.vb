@@ -141,6 +141,13 @@ Partial Public Class frmMain
         Next
     End Sub
 
+    ''' <summary>
+    ''' Mono validates every child control when the form closes; .NET validates only the active one.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return Validate()
+    End Function
+
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub

@@ -41,3 +41,18 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.MENU_MASTER_for_SWIM.My.MySettings
+            Get
+                Return Global.MENU_MASTER_for_SWIM.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

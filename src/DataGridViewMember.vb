@@ -1,0 +1,75 @@
+''' <summary>
+''' 選手一覧。最終行は新規入力行。ヘッダのチェックボックス (MemberCheck) で全選手のチェックを切り替える。
+''' </summary>
+Public Class DataGridViewMember
+    Inherits DataGridView
+
+    Private checkBox As New CheckBox()
+
+    Public Sub New()
+
+        AllowUserToResizeRows = False
+        RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        ShowEditingIcon = False
+        ShowCellToolTips = False
+        Dock = DockStyle.Fill
+
+        Dim column As New DataGridViewCheckBoxColumn
+        column.Name = "CheckColumn"
+        column.HeaderText = ""
+        column.DefaultCellStyle.NullValue = True
+        column.CellTemplate = New DataGridViewMain.CheckBoxCell()
+        column.Width = 30
+        column.Resizable = DataGridViewTriState.False
+        Columns.Add(column)
+
+        Dim column2 As New DataGridViewTextBoxColumn
+        column2.Name = "MemberColumn"
+        column2.HeaderText = "氏名"
+        column2.Width = 100
+        Columns.Add(column2)
+
+        Dim column3 As New DataGridViewTextBoxColumn
+        column3.Name = "PointColumn"
+        column3.HeaderText = "ポイント"
+        column3.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        Columns.Add(column3)
+
+        For Each c As DataGridViewColumn In Columns
+            c.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+
+        ' ヘッダ用チェックボックス (初期状態をチェック済みに)
+        checkBox.Checked = True
+        checkBox.AutoSize = True
+        checkBox.TabStop = False
+        Controls.Add(checkBox)
+        AddHandler checkBox.CheckedChanged, AddressOf CheckBox_CheckedChanged
+        Dim headerCellRect As Rectangle = GetCellDisplayRectangle(0, -1, True)
+        checkBox.Location = New Point(headerCellRect.X + (column.Width - checkBox.Width) \ 2 + RowHeadersWidth, _
+            headerCellRect.Y + (ColumnHeadersHeight - checkBox.Height) \ 2)
+    End Sub
+
+    ''' <summary>
+    ''' Every member row takes the new state, and RowValidated tells the owner that the list changed.
+    ''' </summary>
+    Private Sub CheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        EndEdit()
+        For Each row As DataGridViewRow In Rows
+            If row.IsNewRow Then Continue For
+            row.Cells("CheckColumn").Value = checkBox.Checked
+        Next
+        OnRowValidated(New DataGridViewCellEventArgs(0, 0))
+    End Sub
+
+    Public Property MemberCheck() As Boolean
+        Get
+            Return checkBox.Checked
+        End Get
+        Set(ByVal Value As Boolean)
+            checkBox.Checked = Value
+        End Set
+    End Property
+
+End Class
