@@ -30,7 +30,10 @@ printer
 case "${1:-}" in
     test)
         dotnet build src -v q -nologo
-        HOME=$(mktemp -d) xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests -v q -nologo ;;
+        out=$(mktemp); status=0
+        HOME=$(mktemp -d) xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests -v q -nologo | tee "$out" || status=$?
+        sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\),.*/\2 passed, \1 failed/p' "$out"
+        exit $status ;;
     start)
         dotnet build src -v q -nologo
         cd src/bin/Debug/net48

@@ -227,7 +227,18 @@ Module PrintModule
         ' Each call adds one more handler, so calling this twice would render every page twice.
         ' Call it once.
         AddHandler pdDocument.PrintPage, AddressOf pdDocument_PrintPage
+        AddHandler pdDocument.QueryPageSettings, AddressOf pdDocument_QueryPageSettings
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono sizes the page from PaperSize alone and leaves Landscape out, so there a landscape page
+    ''' is handed on as its paper turned sideways.
+    ''' </summary>
+    Private Sub pdDocument_QueryPageSettings(ByVal sender As Object, ByVal e As QueryPageSettingsEventArgs)
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse Not e.PageSettings.Landscape Then Exit Sub
+        e.PageSettings.PaperSize = New PaperSize(e.PageSettings.PaperSize.PaperName, e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
+        e.PageSettings.Landscape = False
     End Sub
 
 #End Region
@@ -373,8 +384,9 @@ Module PrintModule
         Using NewFont As New Font(FontType, (FontBaseSize * StrPer))
 
             ' format is shared by every cell drawn below. Each draw sets Alignment first, because
-            ' earlier cells leave theirs behind.
-            Dim format As New StringFormat
+            ' earlier cells leave theirs behind. NoClip: Mono's printer drops text clipped to a
+            ' layout rectangle, so text is sized to fit by GetFont and left unclipped.
+            Dim format As New StringFormat(StringFormatFlags.NoClip)
 
             '--------------------------------------------------------------------------------
             ' No.～
@@ -646,7 +658,7 @@ Module PrintModule
                 ElseIf dgvPrint.ViewMemo And Not dgvMember.Visible Then
 
                     ' The memo prints only when the member grid is hidden. It is not shrunk, and
-                    ' text past the padded box is clipped.
+                    ' text past the padded box runs on below it.
                     DrawRect = New RectangleF(e.MarginBounds.X, e.MarginBounds.Bottom - View2Height, e.MarginBounds.Width - View1Width - View1Margin, View2Height)
 
                     e.Graphics.DrawRectangle(Pens.Black, DrawRect.X, DrawRect.Y, DrawRect.Width, DrawRect.Height)
@@ -685,7 +697,7 @@ Module PrintModule
         Dim DrawRect As New RectangleF(DrawRectF.X, DrawRectF.Y, DrawRectF.Width, DrawRectF.Height * 3 / 4)
 
         e.Graphics.DrawRectangle(Pens.Black, DrawRect.X, DrawRect.Y, DrawRect.Width, DrawRect.Height)
-        Dim format As StringFormat = New StringFormat
+        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
         format.Alignment = StringAlignment.Center
         format.LineAlignment = StringAlignment.Center
         e.Graphics.DrawString(strText, GetFont(e, strText, TextFont, DrawRect), Brushes.Black, DrawRect, format)
@@ -709,7 +721,7 @@ Module PrintModule
     ''' <param name="strText2">描画する文字（値の部分）</param>
     ''' <param name="DrawRectF">描画範囲</param>
     Private Sub DrawInfo(ByVal e As PrintPageEventArgs, ByVal TextFont As Font, ByVal strText1 As String, ByVal strText2 As String, ByRef DrawRectF As RectangleF)
-        Dim format As StringFormat = New StringFormat
+        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
 
         format.Alignment = StringAlignment.Near
         format.LineAlignment = StringAlignment.Center
@@ -757,7 +769,7 @@ Module PrintModule
         Next
 
         Dim RowAddValue As Single = DrawRectF.Width * dgv.RowHeadersWidth / ColWidth
-        Dim format As StringFormat = New StringFormat
+        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
         format.LineAlignment = StringAlignment.Center
         format.Alignment = StringAlignment.Center
 
