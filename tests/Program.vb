@@ -13,6 +13,14 @@ Friend Module Program
         Answers.Enqueue(Action)
     End Sub
 
+    ''' <summary> Queues a click on Result in the next dialog, whose caption goes into Captions. </summary>
+    Sub Answer(ByVal Result As DialogResult, Optional ByVal Captions As List(Of String) = Nothing)
+        Answer(Sub(f)
+                   If Captions IsNot Nothing Then Captions.Add(f.Text)
+                   f.DialogResult = Result
+               End Sub)
+    End Sub
+
     Private Sub Application_Idle(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal AndAlso f.Tag IsNot "answered" AndAlso Answers.Count > 0 Then
@@ -47,6 +55,35 @@ Friend Module Program
         Pump(Function() Text IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of dlgLicenceKey).Any())
         LicenceText = Text
         Return form
+    End Function
+
+    ''' <summary>
+    ''' Types Text into a cell of the grid and presses Enter, through the grid's own key handling.
+    ''' </summary>
+    Sub TypeIn(ByVal dgv As DataGridViewMain, ByVal Row As Integer, ByVal Column As String, ByVal Text As String)
+        dgv.CurrentCell = dgv.Rows(Row).Cells(Column)
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = Text
+        GetType(DataGridViewMain).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, New Object() {Keys.Enter})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary> Types one set: distance x reps on min:sec. </summary>
+    Sub TypeSet(ByVal dgv As DataGridViewMain, ByVal Row As Integer, ByVal Distance As String, ByVal Reps As String, ByVal Minutes As String, ByVal Seconds As String)
+        TypeIn(dgv, Row, "MenuColumn1", Distance)
+        TypeIn(dgv, Row, "MenuColumn3", Reps)
+        TypeIn(dgv, Row, "MenuColumn5", Minutes)
+        TypeIn(dgv, Row, "MenuColumn7", Seconds)
+    End Sub
+
+    ''' <summary> A cell's text as the grid shows it. </summary>
+    Function Shown(ByVal dgv As DataGridViewMain, ByVal Row As Integer, ByVal Column As String) As String
+        Return Convert.ToString(dgv.Rows(Row).Cells(Column).FormattedValue)
+    End Function
+
+    ''' <summary> Hours, minutes and seconds of a row's start time as shown, "17:38:00". </summary>
+    Function StartOf(ByVal dgv As DataGridViewMain, ByVal Row As Integer) As String
+        Return Shown(dgv, Row, "TimeColumn1") & ":" & Shown(dgv, Row, "TimeColumn3") & ":" & Shown(dgv, Row, "TimeColumn5")
     End Function
 
     ''' <summary> The grid of the selected practice tab. </summary>
