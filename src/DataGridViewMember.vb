@@ -21,6 +21,7 @@ Public Class DataGridViewMember
         column.DefaultCellStyle.NullValue = True
         column.CellTemplate = New DataGridViewMain.CheckBoxCell()
         column.Width = 30
+        column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         column.Resizable = DataGridViewTriState.False
         Columns.Add(column)
 
@@ -28,12 +29,14 @@ Public Class DataGridViewMember
         column2.Name = "MemberColumn"
         column2.HeaderText = "氏名"
         column2.Width = 100
+        column2.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Columns.Add(column2)
 
         Dim column3 As New DataGridViewTextBoxColumn
         column3.Name = "PointColumn"
         column3.HeaderText = "ポイント"
         column3.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        column3.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Columns.Add(column3)
 
         For Each c As DataGridViewColumn In Columns
