@@ -45,13 +45,11 @@ Public Class DataGridViewMember
 
         ' ヘッダ用チェックボックス (初期状態をチェック済みに)
         checkBox.Checked = True
-        checkBox.AutoSize = True
+        checkBox.Size = New Size(15, 15)
         checkBox.TabStop = False
         Controls.Add(checkBox)
         AddHandler checkBox.CheckedChanged, AddressOf CheckBox_CheckedChanged
-        Dim headerCellRect As Rectangle = GetCellDisplayRectangle(0, -1, True)
-        checkBox.Location = New Point(headerCellRect.X + (column.Width - checkBox.Width) \ 2 + RowHeadersWidth, _
-            headerCellRect.Y + (ColumnHeadersHeight - checkBox.Height) \ 2)
+        checkBox.Location = New Point(RowHeadersWidth + (column.Width - checkBox.Width) \ 2, (ColumnHeadersHeight - checkBox.Height) \ 2)
     End Sub
 
     ''' <summary>

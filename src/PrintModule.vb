@@ -206,7 +206,7 @@ Module PrintModule
         Dim PrintKind As Integer = Settings.Instance.PrintKind
         Dim Ret As PaperSize = Nothing
         For Each Kind As PaperSize In pdDocument.PrinterSettings.PaperSizes
-            If Kind.Kind = PrintKind Then
+            If GetPaperKind(Kind) = PrintKind Then
                 Ret = Kind
                 Exit For
             End If
@@ -230,6 +230,15 @@ Module PrintModule
         AddHandler pdDocument.QueryPageSettings, AddressOf pdDocument_QueryPageSettings
 
     End Sub
+
+    ''' <summary>
+    ''' Mono lists a printer's papers as Custom, so there the kind is read from the paper's name (A4).
+    ''' </summary>
+    Private Function GetPaperKind(ByVal Paper As PaperSize) As PaperKind
+        Dim Kind As PaperKind = Paper.Kind
+        If Kind = PaperKind.Custom Then [Enum].TryParse(Paper.PaperName, Kind)
+        Return Kind
+    End Function
 
     ''' <summary>
     ''' Mono sizes the page from PaperSize alone and leaves Landscape out, so there a landscape page
@@ -916,7 +925,7 @@ Module PrintModule
 
         ' Settings are saved before being applied to pdDocument. Margin values stay in hundredths
         ' of an inch, as Margins holds them, so SetpdDocument can feed them back unchanged.
-        Settings.Instance.PrintKind = pdsp.PageSettings.PaperSize.Kind
+        Settings.Instance.PrintKind = GetPaperKind(pdsp.PageSettings.PaperSize)
         Settings.Instance.PrintLandscape = pdsp.PageSettings.Landscape
         Settings.Instance.PrintLeftMargin = pdsp.PageSettings.Margins.Left
         Settings.Instance.PrintRightMargin = pdsp.PageSettings.Margins.Right

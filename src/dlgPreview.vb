@@ -90,6 +90,9 @@ Public Class dlgPreview
     '''PrintPreviewクリック時の処理
     Private Sub ppcPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ppcPreview.Click
 
+        ' Mono keeps no zoom value while AutoZoom is on, so there its fitted page counts as 100%.
+        If ppcPreview.Zoom = 0 Then ppcPreview.Zoom = 1
+
         If CType(ppcPreview.Tag, Boolean) Then '100%<=>200%の交互
 
             ' Doubles whatever zoom is current, including the auto-fit value: 0.4 becomes 0.8,

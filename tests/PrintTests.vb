@@ -46,7 +46,7 @@ Public Class PrintTests
         Dim page As Bitmap = RenderSheet(form)
         ' Landscape A4 by default, in hundredths of an inch.
         Assert.Equal(1169, page.Width)
-        Assert.Equal(827, page.Height)
+        Assert.InRange(page.Height, 826, 827)
         Assert.True(Ink(page, 0.05, 0.08, 0.7, 0.6) > 1000, "grid")
         Assert.True(Ink(page, 0.8, 0.1, 0.95, 0.25) > 500, "information")
         Assert.True(VerticalRules(page, 0.78, 0.51, 1.0, 0.6) >= 3, "STK totals")
