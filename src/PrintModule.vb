@@ -282,6 +282,10 @@ Module PrintModule
             End If
         End If
 
+        ' Mono's printer draws text 100/72 too large and too far from the origin while lines keep
+        ' the page unit, so there the page is drawn in points scaled back to hundredths of an inch.
+        If Not PreviewFlag AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
+
         ' Content is drawn before the white strips below, so in preview the strips cover whatever
         ' falls where the printer cannot reach.
         DrawData(e)
@@ -393,9 +397,8 @@ Module PrintModule
         Using NewFont As New Font(FontType, (FontBaseSize * StrPer))
 
             ' format is shared by every cell drawn below. Each draw sets Alignment first, because
-            ' earlier cells leave theirs behind. NoClip: Mono's printer drops text clipped to a
-            ' layout rectangle, so text is sized to fit by GetFont and left unclipped.
-            Dim format As New StringFormat(StringFormatFlags.NoClip)
+            ' earlier cells leave theirs behind.
+            Dim format As New StringFormat
 
             '--------------------------------------------------------------------------------
             ' No.～
@@ -667,7 +670,7 @@ Module PrintModule
                 ElseIf dgvPrint.ViewMemo And Not dgvMember.Visible Then
 
                     ' The memo prints only when the member grid is hidden. It is not shrunk, and
-                    ' text past the padded box runs on below it.
+                    ' text past the padded box is clipped.
                     DrawRect = New RectangleF(e.MarginBounds.X, e.MarginBounds.Bottom - View2Height, e.MarginBounds.Width - View1Width - View1Margin, View2Height)
 
                     e.Graphics.DrawRectangle(Pens.Black, DrawRect.X, DrawRect.Y, DrawRect.Width, DrawRect.Height)
@@ -706,7 +709,7 @@ Module PrintModule
         Dim DrawRect As New RectangleF(DrawRectF.X, DrawRectF.Y, DrawRectF.Width, DrawRectF.Height * 3 / 4)
 
         e.Graphics.DrawRectangle(Pens.Black, DrawRect.X, DrawRect.Y, DrawRect.Width, DrawRect.Height)
-        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
+        Dim format As StringFormat = New StringFormat
         format.Alignment = StringAlignment.Center
         format.LineAlignment = StringAlignment.Center
         e.Graphics.DrawString(strText, GetFont(e, strText, TextFont, DrawRect), Brushes.Black, DrawRect, format)
@@ -730,7 +733,7 @@ Module PrintModule
     ''' <param name="strText2">描画する文字（値の部分）</param>
     ''' <param name="DrawRectF">描画範囲</param>
     Private Sub DrawInfo(ByVal e As PrintPageEventArgs, ByVal TextFont As Font, ByVal strText1 As String, ByVal strText2 As String, ByRef DrawRectF As RectangleF)
-        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
+        Dim format As StringFormat = New StringFormat
 
         format.Alignment = StringAlignment.Near
         format.LineAlignment = StringAlignment.Center
@@ -778,7 +781,7 @@ Module PrintModule
         Next
 
         Dim RowAddValue As Single = DrawRectF.Width * dgv.RowHeadersWidth / ColWidth
-        Dim format As StringFormat = New StringFormat(StringFormatFlags.NoClip)
+        Dim format As StringFormat = New StringFormat
         format.LineAlignment = StringAlignment.Center
         format.Alignment = StringAlignment.Center
 
