@@ -591,12 +591,14 @@ Public Class DataGridViewMain
 
     ''' <summary>
     ''' Mono never raises CellParsing, so its rules are applied to the committed value here. They
-    ''' give the same value when applied twice.
+    ''' give the same value when applied twice. Mono also raises CellValidated before the value is
+    ''' stored, so the view is brought up to date here as CellValidated does.
     ''' </summary>
     Private Sub DataGridViewMain_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellEndEdit
         Dim args As New DataGridViewCellParsingEventArgs(e.RowIndex, e.ColumnIndex, Convert.ToString(CurrentCell.Value), GetType(String), CurrentCell.InheritedStyle)
         DataGridViewMain_CellParsing(Me, args)
         If args.ParsingApplied AndAlso Convert.ToString(CurrentCell.Value) <> args.Value Then CurrentCell.Value = args.Value
+        If CellChangeFlag Then UpdatedgvView()
     End Sub
 
     ''' <summary>
