@@ -8,7 +8,7 @@ export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
 
 install() {
     local missing=""
-    for p in mono-complete xvfb cups printer-driver-cups-pdf fonts-ipafont-gothic gcc; do
+    for p in mono-complete xvfb cups printer-driver-cups-pdf fonts-ipafont-gothic gcc poppler-utils; do
         dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
     done
     if [ -n "$missing" ]; then

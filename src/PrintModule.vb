@@ -883,6 +883,9 @@ Module PrintModule
 
             FontTextFontSize = 0
 
+            ' Mono's preview leaves its own controller on pdDocument, so the printer's is set here.
+            pdDocument.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
+
             '印刷
             pdDocument.Print()
 

@@ -61,4 +61,45 @@ Public Class PrintTests
         form.Close()
     End Sub
 
+    ''' <summary> Where the cups-pdf queue puts this user's prints: ~/PDF of the user's own home. </summary>
+    Private Shared Function PdfFolder() As String
+        Dim Line As String = IO.File.ReadAllLines("/etc/passwd").First(Function(l) l.StartsWith(Environment.UserName & ":"))
+        Return IO.Path.Combine(Line.Split(":"c)(5), "PDF")
+    End Function
+
+    <Fact>
+    Sub PrintAfterPreviewLandsOnThePrinterAsTheSameSheet()
+        Dim form As frmMain = StartMainForm()
+        Dim dgv As DataGridViewMain = Practice(form)
+        TypeSet(dgv, 0, "100", "4", "1", "30")
+        Dim Started As Date = Now
+        ' 印刷プレビュー, then 印刷 there, OK in the print dialog, and back out of the preview.
+        Answer(Sub(f)
+                   Dim dlg As dlgPreview = DirectCast(f, dlgPreview)
+                   dlg.Refresh()
+                   Answer(DialogResult.OK)
+                   dlg.btnPrint.PerformClick()
+                   dlg.Close()
+               End Sub)
+        form.tsmiPrintPreview.PerformClick()
+
+        Dim Pdf As String = Nothing
+        Pump(Function()
+                 Pdf = If(IO.Directory.Exists(PdfFolder()), IO.Directory.GetFiles(PdfFolder(), "*.pdf").FirstOrDefault(Function(p) IO.File.GetLastWriteTime(p) >= Started.AddSeconds(-1)), Nothing)
+                 Return Pdf IsNot Nothing
+             End Function)
+        Assert.NotNull(Pdf)
+        Threading.Thread.Sleep(1000)
+        Dim Bbox As String = Process.Start(New ProcessStartInfo("pdftotext", "-bbox """ & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Dim Page As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(Bbox, "<page width=""([\d.]+)"" height=""([\d.]+)""")
+        Dim Width As Double = Double.Parse(Page.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
+        Assert.True(Width > Double.Parse(Page.Groups(2).Value, Globalization.CultureInfo.InvariantCulture), "landscape")
+        ' The information title sits in the right-hand panel, inside the page, as in the preview.
+        Dim Title As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(Bbox, "<word xMin=""([\d.]+)""[^>]*>インフォメーション<")
+        Assert.True(Title.Success, "information title printed")
+        Assert.InRange(Double.Parse(Title.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), Width * 0.78, Width * 0.9)
+        dgv.ChangeFlag = False
+        form.Close()
+    End Sub
+
 End Class
