@@ -50,6 +50,8 @@ Friend Module Program
                    Text = dlg.lblSentence4.Text & dlg.txtID.Text
                    dlg.btnOk.PerformClick()
                End Sub)
+        ' A new document, as in a new process: frmMain_Load hands its print handlers to it once.
+        pdDocument = New Drawing.Printing.PrintDocument()
         Dim form As New frmMain
         form.Show()
         Pump(Function() Text IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of dlgLicenceKey).Any())
