@@ -360,7 +360,7 @@ Public Class DataGridViewMain
         ' ヘッダのセルの表示範囲を取得
         Dim headerCellRect As Rectangle = Me.GetCellDisplayRectangle(Me.Columns("CheckColumn").Index, -1, True)
         ' チェックボックスの表示範囲を取得
-        Dim checkBoxRect As Rectangle = checkBox.DisplayRectangle
+        Dim checkBoxRect As Rectangle = New Rectangle(Point.Empty, checkBox.PreferredSize)
         ' チェックボックスをヘッダのセルの中央に配置
         checkBox.SetBounds(headerCellRect.X + (headerCellRect.Width - checkBoxRect.Width) / 2, _
             headerCellRect.Y + (headerCellRect.Height - checkBoxRect.Height) / 2, _
