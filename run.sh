@@ -32,7 +32,7 @@ case "${1:-}" in
         dotnet build tests -v q -nologo
         # The program keeps its settings and files under HOME: the tests get a new one.
         out=$(mktemp); status=0
-        HOME=$(mktemp -d) xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests --no-build -v q -nologo | tee "$out" || status=$?
+        HOME=$(mktemp -d) timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests --no-build -v q -nologo | tee "$out" || status=$?
         sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\),.*/\2 passed, \1 failed/p' "$out"
         exit $status ;;
     start)

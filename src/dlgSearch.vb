@@ -99,6 +99,14 @@ Public Class dlgSearch
 
             If strText.Contains(txtSearch.Text) Then
                 frm.cbFolder.Text = strElm(2)
+                ' The found file's month, day and list entry are selected, as the open command reads them.
+                frm.lblMonth.Text = strElm(0).Substring(0, 4) & "年" & strElm(0).Substring(4, 2) & "月"
+                For Each cell As DataGridViewCell In frm.dgvCalendar.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell))
+                    If Convert.ToString(cell.Value) = CInt(strElm(0).Substring(6, 2)).ToString Then frm.dgvCalendar.CurrentCell = cell
+                Next
+                For i As Integer = 0 To frm.lbFile.Items.Count - 1
+                    If strElm(0).Substring(0, 8) & GetFileNameFromlbFileText(frm.lbFile.Items(i)) = strElm(0) Then frm.lbFile.SelectedIndex = i
+                Next
                 Call frm.cmsiFileOpen.PerformClick()
                 Exit Sub
             ElseIf count = strFile.Length - 1 Then

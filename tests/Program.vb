@@ -50,7 +50,12 @@ Friend Module Program
                    Text = dlg.lblSentence4.Text & dlg.txtID.Text
                    dlg.btnOk.PerformClick()
                End Sub)
-        ' A new document, as in a new process: frmMain_Load hands its print handlers to it once.
+        ' A first start, as on a new machine: no settings and no practice files, and a new document
+        ' that frmMain_Load hands its print handlers to once.
+        Settings.Instance = New Settings()
+        For Each Folder As String In {IO.Path.GetDirectoryName(Settings.GetSettingPath()), Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\MENU MASTER for SWIM Data"}
+            If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        Next
         pdDocument = New Drawing.Printing.PrintDocument()
         Dim form As New frmMain
         form.Show()
