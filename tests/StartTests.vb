@@ -13,4 +13,32 @@ Public Class StartTests
         form.Close()
     End Sub
 
+    <Fact>
+    Sub WrongLicenceKeyIsRefusedAndTheIdCopied()
+        Dim form As frmMain = StartMainForm()
+        Dim Captions As New List(Of String)
+        Dim Copied As String = Nothing
+        ' バージョン情報 > ユーザー登録 opens the licence dialog.
+        Answer(Sub(f)
+                   DirectCast(f, dlgAbout).btnUserEntry.PerformClick()
+                   f.Close()
+               End Sub)
+        Answer(Sub(f)
+                   Dim dlg As dlgLicenceKey = DirectCast(f, dlgLicenceKey)
+                   dlg.btnCopy.PerformClick()
+                   Copied = Clipboard.GetText()
+                   Answer(DialogResult.OK, Captions)
+                   dlg.txtLicenceKey.Text = "ABCDEFGHIJKLM"
+                   dlg.btnOk.PerformClick()
+                   Assert.True(dlg.Visible)
+                   dlg.txtLicenceKey.Text = ""
+                   dlg.btnOk.PerformClick()
+               End Sub)
+        form.tsmiAbout.PerformClick()
+        Assert.Equal({"エラー"}, Captions)
+        Assert.Equal(Settings.Instance.UserID, Copied)
+        Assert.Equal("", Settings.Instance.UserKey)
+        form.Close()
+    End Sub
+
 End Class
