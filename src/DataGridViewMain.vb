@@ -657,6 +657,17 @@ Public Class DataGridViewMain
         End If
 
     End Sub
+    ''' <summary>
+    ''' Mono raises no CurrentCellDirtyStateChanged when a box is clicked, so there the click is
+    ''' committed here as that handler does.
+    ''' </summary>
+    Private Sub DataGridViewMain_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellContentClick
+        If Columns(e.ColumnIndex).Name = "CheckColumn" AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+            CommitEdit(DataGridViewDataErrorContexts.Commit)
+            UpdatedgvView()
+        End If
+    End Sub
+
     Private Sub DataGridViewMain_CellPainting(ByVal sender As Object, _
         ByVal e As DataGridViewCellPaintingEventArgs) Handles Me.CellPainting
 

@@ -20,9 +20,8 @@ Public Class GridTests
         Assert.Equal("17:53", form.txtEndTime1.Text & ":" & form.txtEndTime2.Text)
         Assert.Equal("800", form.txtTotal.Text)
 
-        ' Unchecking a row takes it out of the times and the total, as a click on its box does.
-        dgv.Rows(0).Cells("CheckColumn").Value = False
-        dgv.UpdatedgvView()
+        ' A click on a row's box takes it out of the times and the total.
+        ClickBox(dgv, 0)
         Assert.Equal("400", form.txtTotal.Text)
         Assert.Equal("17:38:00", StartOf(dgv, 1))
         dgv.ChangeFlag = False

@@ -75,6 +75,13 @@ Friend Module Program
         Application.DoEvents()
     End Sub
 
+    ''' <summary> Clicks a row's check box, through the grid's own click handling. </summary>
+    Sub ClickBox(ByVal dgv As DataGridViewMain, ByVal Row As Integer)
+        dgv.CurrentCell = dgv.Rows(Row).Cells("CheckColumn")
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, New Object() {New DataGridViewCellEventArgs(0, Row)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary> Types one set: distance x reps on min:sec. </summary>
     Sub TypeSet(ByVal dgv As DataGridViewMain, ByVal Row As Integer, ByVal Distance As String, ByVal Reps As String, ByVal Minutes As String, ByVal Seconds As String)
         TypeIn(dgv, Row, "MenuColumn1", Distance)

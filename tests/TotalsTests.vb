@@ -19,8 +19,7 @@ Public Class TotalsTests
         Assert.Equal("K 200", Totals(dgvSKP))
         Assert.Equal("", Totals(dgvEGY))
 
-        dgv.Rows(2).Cells("CheckColumn").Value = False
-        dgv.UpdatedgvView()
+        ClickBox(dgv, 2)
         Assert.Equal("FR 800", Totals(dgvSTK))
 
         ' Each practice shows its own totals when its tab is selected.
