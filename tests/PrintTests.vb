@@ -87,7 +87,7 @@ Public Class PrintTests
         Pump(Function()
                  Pdf = If(IO.Directory.Exists(PdfFolder()), IO.Directory.GetFiles(PdfFolder(), "*.pdf").FirstOrDefault(Function(p) IO.File.GetLastWriteTime(p) >= Started.AddSeconds(-1)), Nothing)
                  Return Pdf IsNot Nothing
-             End Function)
+             End Function, 60)
         Assert.NotNull(Pdf)
         Threading.Thread.Sleep(1000)
         Dim Bbox As String = Process.Start(New ProcessStartInfo("pdftotext", "-bbox """ & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()

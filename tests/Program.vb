@@ -30,9 +30,9 @@ Friend Module Program
         Next
     End Sub
 
-    ''' <summary> Runs the message loop until Done is true, or for at most 20 seconds. </summary>
-    Sub Pump(ByVal Done As Func(Of Boolean))
-        Dim Limit As Date = Now.AddSeconds(20)
+    ''' <summary> Runs the message loop until Done is true, or for at most Seconds. </summary>
+    Sub Pump(ByVal Done As Func(Of Boolean), Optional ByVal Seconds As Integer = 20)
+        Dim Limit As Date = Now.AddSeconds(Seconds)
         Do Until Done() OrElse Now > Limit
             Application.DoEvents()
             Threading.Thread.Sleep(5)
