@@ -64,5 +64,11 @@ Public Class DataGridViewCalendar
         e.Handled = True
     End Sub
 
+    ''' <summary>
+    ''' Mono raises no CellContentDoubleClick, so there a double-click on a cell raises it here.
+    ''' </summary>
+    Private Sub DataGridViewCalendar_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Me.CellDoubleClick
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then OnCellContentDoubleClick(e)
+    End Sub
 
 End Class

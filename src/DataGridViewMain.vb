@@ -404,6 +404,14 @@ Public Class DataGridViewMain
     ' CellValueChangedイベントの直後にValidatedイベントが行われてしまうので resendValidationを使っても無効
     ' →frmMainにて制御
 
+    ''' <summary>
+    ''' Mono moves the current cell and the selection on a right-click; .NET leaves them as they are.
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        If e.Button = MouseButtons.Right AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then Exit Sub
+        MyBase.OnMouseDown(e)
+    End Sub
+
     ' ダイアログ キーの処理
     Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If (keyData And Keys.KeyCode) = Keys.Enter Or (keyData And Keys.KeyCode) = Keys.Tab Then
@@ -1081,6 +1089,8 @@ Public Class DataGridViewMain
             Columns("MenuColumn1").DisplayIndex = Columns("MenuColumn1").Index
             Columns("MenuColumn3").DisplayIndex = Columns("MenuColumn3").Index
         End If
+        ' .NET has shifted the "x" between them by now; Mono's setter shifts no other column.
+        Columns("MenuColumn2").DisplayIndex = Columns("MenuColumn2").Index
 
         Columns("STKColumn").HeaderText = Settings.Instance.STKText
         Columns("SKPColumn").HeaderText = Settings.Instance.SKPText

@@ -64,6 +64,14 @@ Public Class DataGridViewMember
         OnRowValidated(New DataGridViewCellEventArgs(0, 0))
     End Sub
 
+    ''' <summary>
+    ''' Mono never raises RowValidated, so there a changed cell or a removed row tells the owner
+    ''' that the list changed, as RowValidated does under .NET.
+    ''' </summary>
+    Private Sub DataGridViewMember_Changed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CellValueChanged, Me.RowsRemoved
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then OnRowValidated(New DataGridViewCellEventArgs(0, 0))
+    End Sub
+
     Public Property MemberCheck() As Boolean
         Get
             Return checkBox.Checked

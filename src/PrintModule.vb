@@ -883,11 +883,14 @@ Module PrintModule
 
             FontTextFontSize = 0
 
-            ' Mono's preview leaves its own controller on pdDocument, so the printer's is set here.
+            ' Mono's preview leaves its own controller on pdDocument, so the printer's is set here,
+            ' and the preview's is put back for the preview's next drawing.
+            Dim Controller As PrintController = pdDocument.PrintController
             pdDocument.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
 
             '印刷
             pdDocument.Print()
+            pdDocument.PrintController = Controller
 
             PreviewFlag = True
 

@@ -40,7 +40,12 @@ Public Class dlgPreview
         Me.Width = dispWidth
         Me.Top = 0
         Me.Left = dispLeft
+        ' Mono centres a CenterParent form after Load; .NET keeps the place set here.
+        Me.StartPosition = FormStartPosition.Manual
 
+        ' Mono's preview puts in its own controller only in place of a plain one, so a controller
+        ' left by an earlier preview or print would draw this preview, or print it.
+        pdDocument.PrintController = New Drawing.Printing.StandardPrintController()
         ppcPreview.Document = pdDocument
         ppcPreview.AutoZoom = True
         ' Tag True means the next click doubles the zoom.

@@ -241,16 +241,14 @@ Public Class dlgSetup
                 For Each File As String In System.IO.Directory.GetFiles(dirArray(i), "*.dat")
                     'dirArray(i)内の全てのファイルを新しい保存先の同名フォルダへ移動
                     System.IO.File.Move(File, txtSavePath.Text & System.IO.Path.GetFileName(dirArray(i)) & "\" & System.IO.Path.GetFileName(File))
-                    '空であれば削除している
-                    If i = dirArray.Length - 1 And _
-                        System.IO.Directory.GetDirectories(dirArray(i)).Length = 0 And _
-                        System.IO.Directory.GetFiles(dirArray(i)).Length = 0 Then
-                        System.IO.Directory.Delete(dirArray(i))
-                    End If
                 Next
+                '空であれば削除している
+                If System.IO.Directory.GetDirectories(dirArray(i)).Length = 0 And _
+                    System.IO.Directory.GetFiles(dirArray(i)).Length = 0 Then
+                    System.IO.Directory.Delete(dirArray(i))
+                End If
             Next
-            ' This delete is not recursive, so it succeeds only if the old save folder is empty by
-            ' now.
+            ' This delete is not recursive: it succeeds once every emptied folder was deleted above.
             System.IO.Directory.Delete(Settings.Instance.SavePath)
             Settings.Instance.SavePath = txtSavePath.Text
         End If

@@ -215,6 +215,8 @@ Partial Public Class frmMain
 
         'クリックされたタブを探して削除する
         tcView.SelectedTab.Dispose()
+        ' .NET then selects the first tab and raises SelectedIndexChanged; Mono does neither.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then tcView.SelectedIndex = -1 : tcView.SelectedIndex = 0
 
         With CType(sender, Label)
             If .Equals(lblCloseButton2) Then
@@ -596,9 +598,8 @@ Partial Public Class frmMain
                             Continue For
                         End If
 
-                        ' In VB a string compares equal to Nothing when it is empty, so empty
-                        ' source cells are stored as DBNull rather than "".
-                        If CStr(ccClipboard.Item(intCol - ccClipboard.Left, intRow - ccClipboard.Top)) = Nothing Then
+                        ' Empty and emptied (DBNull) source cells are stored as DBNull rather than "".
+                        If Convert.ToString(ccClipboard.Item(intCol - ccClipboard.Left, intRow - ccClipboard.Top)) = "" Then
                             dgv.Rows(dgv.CurrentCell.RowIndex + (intRow - ccClipboard.Top)).Cells(intCol).Value = DBNull.Value
                         Else
                             dgv.Rows(dgv.CurrentCell.RowIndex + (intRow - ccClipboard.Top)).Cells(intCol).Value = ccClipboard.Item(intCol - ccClipboard.Left, intRow - ccClipboard.Top)

@@ -207,12 +207,14 @@ Partial Public Class frmMain
         DateText &= Day.ToString("00")
         ' SavePath ends with a backslash (see DataCheck), so only the folder name is appended.
         Dim S() As String = Directory.GetFiles(Settings.Instance.SavePath & cbFolder.Text, DateText & "*.dat", SearchOption.TopDirectoryOnly)
+        ' Windows lists the names in order, as the list shows them; other file systems may not.
+        Array.Sort(S)
 
         For Each Text As String In S
             Dim FileName As String = Path.GetFileNameWithoutExtension(Text)
             If FileName.Length = 10 Then
                 Dim SplData() As String = File.ReadAllLines(Text)
-                lbFile.Items.Add("No." & Convert.ToInt16(SplData(3)).ToString("00") & " " & SplData(4) & ":" & SplData(5) & "-")
+                lbFile.Items.Add("No." & Convert.ToInt16(SplData(1)).ToString("00") & " " & SplData(2).Replace(vbTab, ":") & "-")
             Else
                 ' Longer names carry everything themselves: characters 8-9 are the number, 10-13
                 ' the start hour and minute, and 14-17 the end hour and minute. This needs at
@@ -385,6 +387,7 @@ Partial Public Class frmMain
         lblSTK.Text = Settings.Instance.STKText & " トータル"
         lblSKP.Text = Settings.Instance.SKPText & " トータル"
         lblEGY.Text = Settings.Instance.EGYText & " トータル"
+        tsMenu.Visible = Settings.Instance.ViewToolBar
 
         ' The "&" marks the following letter as the menu's keyboard access key.
         tsmiViewMember.Text = Settings.Instance.MemberText & " 表示(&M)"

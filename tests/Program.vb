@@ -23,9 +23,10 @@ Friend Module Program
 
     Private Sub Application_Idle(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.Modal AndAlso f.Tag IsNot "answered" AndAlso Answers.Count > 0 Then
+            If f.Modal AndAlso f.Tag IsNot "answered" Then
                 f.Tag = "answered"
-                Answers.Dequeue()(f)
+                ' A dialog that no test expects is cancelled, so that the test fails instead of waiting.
+                If Answers.Count = 0 Then Console.Error.WriteLine("Unexpected dialog: " & f.Text) : f.DialogResult = DialogResult.Cancel Else Answers.Dequeue()(f)
             End If
         Next
     End Sub
@@ -103,6 +104,35 @@ Friend Module Program
     ''' <summary> The grid of the selected practice tab. </summary>
     Function Practice(ByVal form As frmMain) As DataGridViewMain
         Return DirectCast(form.tcView.SelectedTab.Controls(0), DataGridViewMain)
+    End Function
+
+    ''' <summary> Opens 設定, lets Change set the dialog's controls, and presses OK. </summary>
+    Sub Setup(ByVal form As frmMain, ByVal Change As Action(Of dlgSetup))
+        Answer(Sub(f)
+                   Change(DirectCast(f, dlgSetup))
+                   DirectCast(f, dlgSetup).btnOK.PerformClick()
+               End Sub)
+        form.tsmiSetup.PerformClick()
+    End Sub
+
+    ''' <summary> Selects a day of the shown month in the calendar, as a click on it does. </summary>
+    Sub SelectDay(ByVal form As frmMain, ByVal Day As Integer)
+        form.dgvCalendar.CurrentCell = form.dgvCalendar.Rows.Cast(Of DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()).First(Function(c) Convert.ToString(c.Value) = Day.ToString())
+    End Sub
+
+    ''' <summary> Selects rows Top to Bottom from column First to Last, with Top's first cell current. </summary>
+    Sub SelectBlock(ByVal dgv As DataGridViewMain, ByVal Top As Integer, ByVal Bottom As Integer, ByVal First As String, ByVal Last As String)
+        dgv.CurrentCell = dgv.Rows(Top).Cells(First)
+        For Row As Integer = Top To Bottom
+            For Column As Integer = dgv.Columns(First).Index To dgv.Columns(Last).Index
+                dgv.Rows(Row).Cells(Column).Selected = True
+            Next
+        Next
+    End Sub
+
+    ''' <summary> A row's distance, reps, minutes and seconds as shown, "100 4 1 30". </summary>
+    Function SetOf(ByVal dgv As DataGridViewMain, ByVal Row As Integer) As String
+        Return String.Join(" ", {"MenuColumn1", "MenuColumn3", "MenuColumn5", "MenuColumn7"}.Select(Function(c) Shown(dgv, Row, c)))
     End Function
 
 End Module
