@@ -1085,12 +1085,13 @@ Public Class DataGridViewMain
         If Settings.Instance.DisplayViewFlag Then
             Columns("MenuColumn1").DisplayIndex = Columns("MenuColumn3").Index
             Columns("MenuColumn3").DisplayIndex = Columns("MenuColumn1").Index
+            ' Mono's setter shifts no other column and puts the column after one of a lower index at
+            ' the same place, so there MenuColumn3 is placed once more, after the column before them.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then Columns("MenuColumn3").DisplayIndex = Columns("MenuColumn1").Index - 1
         Else
             Columns("MenuColumn1").DisplayIndex = Columns("MenuColumn1").Index
             Columns("MenuColumn3").DisplayIndex = Columns("MenuColumn3").Index
         End If
-        ' .NET has shifted the "x" between them by now; Mono's setter shifts no other column.
-        Columns("MenuColumn2").DisplayIndex = Columns("MenuColumn2").Index
 
         Columns("STKColumn").HeaderText = Settings.Instance.STKText
         Columns("SKPColumn").HeaderText = Settings.Instance.SKPText
