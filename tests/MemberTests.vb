@@ -54,4 +54,30 @@ Public Class MemberTests
         Assert.Equal("山田 True 10,佐藤 True キック", Members())
     End Sub
 
+    <Fact>
+    Sub MembersTypedIntoThePanelStayWithTheirPractice()
+        Dim form As frmMain = StartMainForm()
+        Setup(form, Sub(dlg) DirectCast(dlg.tpMember.Controls("dgvMember"), DataGridViewMember).Rows.Add(Nothing, "Ito", ""))
+        form.tsmiNew.PerformClick()
+        Dim dgv As DataGridViewMain = Practice(form)
+        ' Type a member and a point into the new-entry row, and untick Ito.
+        For Each Cell As String() In {New String() {"MemberColumn", "Mori"}, New String() {"PointColumn", "IM200"}}
+            dgvMember.CurrentCell = dgvMember.Rows(1).Cells(Cell(0))
+            dgvMember.BeginEdit(True)
+            dgvMember.EditingControl.Text = Cell(1)
+            dgvMember.EndEdit()
+        Next
+        dgvMember.Rows(0).Cells("CheckColumn").Value = False
+        Assert.True(dgv.ChangeFlag)
+
+        ' Another practice keeps its own list; back on the first, both changes are there.
+        form.tsmiNew.PerformClick()
+        Assert.Equal("Ito True ", Members())
+        form.tcView.SelectedIndex = 1
+        Assert.Equal("Ito False ,Mori True IM200", Members())
+        Assert.Equal("Ito" & vbTab & "False" & vbTab & vbCr & "Mori" & vbTab & "True" & vbTab & "IM200", dgv.Member)
+        dgv.ChangeFlag = False
+        form.Close()
+    End Sub
+
 End Class

@@ -67,29 +67,52 @@ Public Class PrintTests
         Return IO.Path.Combine(Line.Split(":"c)(5), "PDF")
     End Function
 
+    ''' <summary> Whether the preview shows a page: white paper over a tenth of its middle column. </summary>
+    Private Shared Function ShowsPage(ByVal dlg As dlgPreview) As Boolean
+        dlg.Refresh()
+        Dim Shot As New Bitmap(dlg.ppcPreview.Width, dlg.ppcPreview.Height)
+        dlg.ppcPreview.DrawToBitmap(Shot, New Rectangle(Point.Empty, Shot.Size))
+        Return Enumerable.Range(0, Shot.Height \ 4).Count(Function(y) Shot.GetPixel(Shot.Width \ 2, y * 4).GetBrightness() > 0.95) > Shot.Height \ 40
+    End Function
+
     <Fact>
     Sub PrintAfterPreviewLandsOnThePrinterAsTheSameSheet()
         Dim form As frmMain = StartMainForm()
         Dim dgv As DataGridViewMain = Practice(form)
         TypeSet(dgv, 0, "100", "4", "1", "30")
         Dim Started As Date = Now
-        ' 印刷プレビュー, then 印刷 there, OK in the print dialog, and back out of the preview.
+        Dim Pages As New List(Of Boolean)
+        ' 印刷プレビュー, then 印刷 there, OK in the print dialog, 設定 > OK, and back out of the
+        ' preview; then the preview twice more. Each shows the sheet, and only 印刷 prints.
         Answer(Sub(f)
                    Dim dlg As dlgPreview = DirectCast(f, dlgPreview)
-                   dlg.Refresh()
+                   Pages.Add(ShowsPage(dlg))
                    Answer(DialogResult.OK)
                    dlg.btnPrint.PerformClick()
+                   Answer(DialogResult.OK)
+                   dlg.btnSetup.PerformClick()
+                   Pages.Add(ShowsPage(dlg))
                    dlg.Close()
                End Sub)
         form.tsmiPrintPreview.PerformClick()
+        For i As Integer = 1 To 2
+            Answer(Sub(f)
+                       Pages.Add(ShowsPage(DirectCast(f, dlgPreview)))
+                       f.Close()
+                   End Sub)
+            form.tsmiPrintPreview.PerformClick()
+        Next
+        Assert.Equal({True, True, True, True}, Pages)
 
         Dim Pdf As String = Nothing
+        Dim Printed = Function() If(IO.Directory.Exists(PdfFolder()), IO.Directory.GetFiles(PdfFolder(), "*.pdf").Where(Function(p) IO.File.GetLastWriteTime(p) >= Started.AddSeconds(-1)).ToArray(), New String() {})
         Pump(Function()
-                 Pdf = If(IO.Directory.Exists(PdfFolder()), IO.Directory.GetFiles(PdfFolder(), "*.pdf").FirstOrDefault(Function(p) IO.File.GetLastWriteTime(p) >= Started.AddSeconds(-1)), Nothing)
+                 Pdf = Printed().FirstOrDefault()
                  Return Pdf IsNot Nothing
              End Function, 60)
         Assert.NotNull(Pdf)
-        Threading.Thread.Sleep(1000)
+        Threading.Thread.Sleep(5000)
+        Assert.Equal(1, Printed().Length)
         Dim Bbox As String = Process.Start(New ProcessStartInfo("pdftotext", "-bbox """ & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
         Dim Page As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(Bbox, "<page width=""([\d.]+)"" height=""([\d.]+)""")
         Dim Width As Double = Double.Parse(Page.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
@@ -100,6 +123,27 @@ Public Class PrintTests
         Assert.InRange(Double.Parse(Title.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), Width * 0.78, Width * 0.9)
         dgv.ChangeFlag = False
         form.Close()
+    End Sub
+
+    <Fact>
+    Sub PageSetupIsKeptForTheNextStart()
+        Dim form As frmMain = StartMainForm()
+        ' Mono's page setup dialog: paper A3, portrait, OK.
+        Answer(Sub(f)
+                   Dim Size As ComboBox = DirectCast(f.Controls.Find("combobox_size", True)(0), ComboBox)
+                   Size.SelectedIndex = Size.FindStringExact("A3")
+                   DirectCast(f.Controls.Find("radio_portrait", True)(0), RadioButton).Checked = True
+                   DirectCast(f.Controls.Find("button_ok", True)(0), Button).PerformClick()
+               End Sub)
+        form.tsmiPrintSetup.PerformClick()
+        form.Close()
+
+        ' The next start reads them from the settings file into its print document.
+        Settings.Instance = New Settings()
+        Settings.LoadFromBinaryFile()
+        pdDocument = New PrintDocument()
+        SetpdDocument()
+        Assert.Equal({"A3", "False"}, {pdDocument.DefaultPageSettings.PaperSize.PaperName, CStr(pdDocument.DefaultPageSettings.Landscape)})
     End Sub
 
 End Class

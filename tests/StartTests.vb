@@ -18,9 +18,12 @@ Public Class StartTests
         Dim form As frmMain = StartMainForm()
         Dim Captions As New List(Of String)
         Dim Copied As String = Nothing
-        ' バージョン情報 > ユーザー登録 opens the licence dialog.
+        Dim About As String = Nothing
+        ' バージョン情報 shows the product, and its ユーザー登録 opens the licence dialog.
         Answer(Sub(f)
-                   DirectCast(f, dlgAbout).btnUserEntry.PerformClick()
+                   Dim dlg As dlgAbout = DirectCast(f, dlgAbout)
+                   About = String.Join("|", dlg.lblProductName.Text, dlg.lblVersion.Text, dlg.lblCopyright.Text, dlg.lblCompanyName.Text, dlg.txtUserID.Text)
+                   dlg.btnUserEntry.PerformClick()
                    f.Close()
                End Sub)
         Answer(Sub(f)
@@ -35,6 +38,7 @@ Public Class StartTests
                    dlg.btnOk.PerformClick()
                End Sub)
         form.tsmiAbout.PerformClick()
+        Assert.Equal("MENU MASTER for SWIM|Ver.  3.00|Copyright © Swim Tools 2009|Swim Tools|" & Settings.Instance.UserID, About)
         Assert.Equal({"エラー"}, Captions)
         Assert.Equal(Settings.Instance.UserID, Copied)
         Assert.Equal("", Settings.Instance.UserKey)
