@@ -953,7 +953,9 @@ Public Class DataGridViewMain
     Private Sub SetSetTimeColumn()
         Dim setCount As Integer = 0
         Dim setTime As Date
-        For Each row As DataGridViewRow In Rows
+        ' A set time on the last row makes CellValueChanged append a row. .NET's enumerator goes on
+        ' over it; Mono's throws, so a copy of the rows is walked.
+        For Each row As DataGridViewRow In Rows.Cast(Of DataGridViewRow).ToList()
             row.Cells("SetTimeColumn1").Value = DBNull.Value
             row.Cells("SetTimeColumn3").Value = DBNull.Value
             row.Cells("SetTimeColumn5").Value = DBNull.Value

@@ -95,14 +95,16 @@ Public Class FileTests
         Dim form As frmMain = StartMainForm()
         Setup(form, Sub(dlg) dlg.dgvFolder.Rows.Add("A", "", 0, True))
         ' A Ver.2.00 file in the folder the import dialog starts in: date, No., start, -, set
-        ' interval, -, rows + 1, the rows, then three memo blocks of a length and its lines.
-        Dim Row = Function(Distance As String, Reps As String, Minutes As String, Seconds As String, STK As String)
+        ' interval, -, rows + 1, the rows (a set, a block of two rows x3, a set on the last row),
+        ' then three memo blocks of a length and its lines.
+        Dim Row = Function(Distance As String, Reps As String, Minutes As String, Seconds As String, Block As String, Count As String, STK As String)
                       Dim Fields(25) As String
-                      Fields(7) = Distance : Fields(9) = Reps : Fields(11) = Minutes : Fields(13) = Seconds : Fields(22) = STK
+                      Fields(7) = Distance : Fields(9) = Reps : Fields(11) = Minutes : Fields(13) = Seconds : Fields(14) = Block : Fields(16) = Count : Fields(22) = STK
                       Return String.Join(vbTab, Fields.Select(Function(f) If(f, "")))
                   End Function
-        Dim Lines As String() = {Now.ToString("yyyy") & vbTab & Now.ToString("MM") & vbTab & "03", "1", "06" & vbTab & "30", "0", "00" & vbTab & "20", "0", "4",
-                                 Row("100", "4", "1", "30", "FR"), Row("50", "2", "1", "0", "BA"), Row("", "", "", "", ""), "3", "朝練習", "4", "調子良好", "0", ""}
+        Dim Lines As String() = {Now.ToString("yyyy") & vbTab & Now.ToString("MM") & vbTab & "03", "1", "06" & vbTab & "30", "0", "00" & vbTab & "20", "0", "5",
+                                 Row("100", "4", "1", "30", "", "", "FR"), Row("50", "2", "1", "0", "]", "3", "BA"), Row("25", "2", "0", "30", "]", "", "BA"), Row("200", "1", "3", "0", "", "", "FR"),
+                                 "3", "朝練習", "4", "調子良好", "0", ""}
         Dim Home As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         IO.File.WriteAllText(IO.Path.Combine(Home, Now.ToString("yyyyMM") & "0301.dat"), String.Join(vbCrLf, Lines), Text.Encoding.GetEncoding("Shift-JIS"))
         IO.File.WriteAllText(IO.Path.Combine(Home, "notadate.dat"), "")
@@ -121,9 +123,9 @@ Public Class FileTests
         Assert.Equal(Now.ToString("yyyy/MM/") & "03-01", form.tcView.SelectedTab.Text)
         Assert.Equal({"06", "30", "00", "20"}, {form.txtStartTime1.Text, form.txtStartTime2.Text, form.txtSetRest1.Text, form.txtSetRest2.Text})
         Dim dgv As DataGridViewMain = Practice(form)
-        Assert.Equal({"100 4 1 30", "500"}, {SetOf(dgv, 0), form.txtTotal.Text})
-        Assert.Equal("06:36:20", StartOf(dgv, 1))
-        Assert.Equal({"FR", "BA"}, dgvSTK.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal({"100 4 1 30", "1050"}, {SetOf(dgv, 0), form.txtTotal.Text})
+        Assert.Equal({"06:36:20", "END"}, {StartOf(dgv, 1), Shown(dgv, 4, "InfomationColumn")})
+        Assert.Equal({"FR 600", "BA 450"}, dgvSTK.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(1).Value))
         Assert.Contains("調子良好", form.txtMemo.Text)
         form.Close()
     End Sub
