@@ -111,7 +111,6 @@ Public Class SettingsTests
 
         ' Another practice starts with the settings' view; back on the first, its own view returns.
         form.tsmiNew.PerformClick()
-        Dim other As DataGridViewMain = Practice(form)
         Assert.Equal(Before.Split(" "c).Skip(3), Shown().Split(" "c).Skip(3))
         form.tcView.SelectedIndex = 0
         Assert.Equal(After, Shown())
