@@ -487,7 +487,9 @@ Public Class DataGridViewMain
                     End If
                 End If
             Else
-                Return MyBase.ProcessDataGridViewKey(e)
+                ProcessDataGridViewKey = MyBase.ProcessDataGridViewKey(e)
+                ' Mono's Esc disposes the focused editing control and leaves no control focused; .NET gives the grid the focus back.
+                If e.KeyCode = Keys.Escape AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then Focus()
             End If
 
         Catch ex As Exception

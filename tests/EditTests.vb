@@ -72,4 +72,19 @@ Public Class EditTests
         form.Close()
     End Sub
 
+    <Fact>
+    Sub EscCancelsTheEditAndTheGridKeepsTheKeys()
+        Dim form As frmMain = StartMainForm()
+        Dim dgv As DataGridViewMain = Practice(form)
+        dgv.CurrentCell = dgv.Rows(2).Cells("MenuColumn1")
+        dgv.BeginEdit(True)
+        dgv.EditingControl.Text = "300"
+        dgv.EditingControl.Focus()
+        ' Esc as the message loop hands it to the focused editing control.
+        dgv.EditingControl.PreProcessMessage(Message.Create(dgv.EditingControl.Handle, &H100, New IntPtr(Keys.Escape), IntPtr.Zero))
+        Application.DoEvents()
+        Assert.Equal({"", "True"}, {Shown(dgv, 2, "MenuColumn1"), dgv.Focused.ToString()})
+        form.Close()
+    End Sub
+
 End Class
