@@ -54,7 +54,7 @@ Public Class DataGridViewCalendar
                 ' The text is drawn in the cell's own ForeColor over the selection back color, so
                 ' the current cell keeps its custom text color instead of the selection fore
                 ' color.
-                TextRenderer.DrawText(e.Graphics, e.Value, e.CellStyle.Font, e.CellBounds, e.CellStyle.ForeColor, e.CellStyle.SelectionBackColor, fmt)
+                TextRenderer.DrawText(e.Graphics, e.FormattedValue, e.CellStyle.Font, e.CellBounds, e.CellStyle.ForeColor, e.CellStyle.SelectionBackColor, fmt)
             End If
         Else
             e.Paint(e.ClipBounds, DataGridViewPaintParts.All)

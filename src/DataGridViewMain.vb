@@ -689,7 +689,9 @@ Public Class DataGridViewMain
         End If
 
         'セルの背景を塗る
-        e.Graphics.FillRectangle(New SolidBrush(e.CellStyle.BackColor), e.CellBounds)
+        Using BackBrush As New SolidBrush(e.CellStyle.BackColor)
+            e.Graphics.FillRectangle(BackBrush, e.CellBounds)
+        End Using
 
         '罫線を描く
         e.Paint(e.ClipBounds, DataGridViewPaintParts.Border)
@@ -701,12 +703,14 @@ Public Class DataGridViewMain
         'セルの境界線を描く
         '列ヘッダーの場合はブラシの色をGridColor、位置を調節
         drawRect.Inflate(-1, -1)
-        e.Graphics.DrawLine(New Pen(Me.GridColor), _
-            New Point(drawRect.Right - 1, drawRect.Top + 5), _
-            New Point(drawRect.Right - 1, drawRect.Bottom - 5))
-        e.Graphics.DrawLine(New Pen(Me.DefaultCellStyle.BackColor), _
-            New Point(drawRect.Right, drawRect.Top + 5), _
-            New Point(drawRect.Right, drawRect.Bottom - 5))
+        Using GridPen As New Pen(Me.GridColor), BackPen As New Pen(Me.DefaultCellStyle.BackColor)
+            e.Graphics.DrawLine(GridPen, _
+                New Point(drawRect.Right - 1, drawRect.Top + 5), _
+                New Point(drawRect.Right - 1, drawRect.Bottom - 5))
+            e.Graphics.DrawLine(BackPen, _
+                New Point(drawRect.Right, drawRect.Top + 5), _
+                New Point(drawRect.Right, drawRect.Bottom - 5))
+        End Using
 
         '列ヘッダーのスタイルを決定
         Dim textFormat As TextFormatFlags = _
@@ -871,7 +875,7 @@ Public Class DataGridViewMain
                     i = i - 1
                 End While
 
-                While Convert.ToString(Rows(i).Cells("MenuColumn8").Value) = "]"
+                While i < Rows.Count AndAlso Convert.ToString(Rows(i).Cells("MenuColumn8").Value) = "]"
                     If Rows(i).Cells("CheckColumn").FormattedValue Then
                         RestFlag = True
                         Exit While

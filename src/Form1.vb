@@ -66,14 +66,15 @@ Partial Public Class frmMain
         ' Start and end times become part of the file name after the date and number.
         Dim strTime As String = dgv.StartTime1 & dgv.StartTime2 & dgv.EndTime1 & dgv.EndTime2
         ' A tab titled with this grid's own date and number means the same session is being
-        ' resaved. Every file with that prefix is deleted because the time part of the name may
-        ' have changed.
+        ' resaved. Every other file with that prefix is deleted because the time part of the name
+        ' may have changed, but only once the new file is written.
         If strFile = dgv.Date1 & "/" & dgv.Date2 & "/" & dgv.Date3 & "-" & dgv.Number.ToString("00") Then
             '既存ファイルは上書き
-            For Each strFiles As String In Directory.GetFiles(Settings.Instance.SavePath & cbFolder.Text, strFile.Replace("/", "").Replace("-", "") & "*.dat", SearchOption.TopDirectoryOnly)
-                File.Delete(strFiles)
-            Next
+            Dim strOld() As String = Directory.GetFiles(Settings.Instance.SavePath & cbFolder.Text, strFile.Replace("/", "").Replace("-", "") & "*.dat", SearchOption.TopDirectoryOnly)
             blnRtn = WriteProccess(Settings.Instance.SavePath & cbFolder.Text & "\" & GetTitleFromlbFileText(strFile, strTime))
+            For Each strFiles As String In strOld
+                If blnRtn AndAlso Path.GetFileName(strFiles) <> GetTitleFromlbFileText(strFile, strTime) Then File.Delete(strFiles)
+            Next
         Else
             '新規作成した場合、上書きチェック
             strFile = dgv.Date1 & "/" & dgv.Date2 & "/" & dgv.Date3 & "-" & dgv.Number.ToString("00")
@@ -83,10 +84,10 @@ Partial Public Class frmMain
                     Return False
                 End If
             End If
-            For Each strFiles As String In str
-                File.Delete(strFiles)
-            Next
             blnRtn = WriteProccess(Settings.Instance.SavePath & cbFolder.Text & "\" & GetTitleFromlbFileText(strFile, strTime))
+            For Each strFiles As String In str
+                If blnRtn AndAlso Path.GetFileName(strFiles) <> GetTitleFromlbFileText(strFile, strTime) Then File.Delete(strFiles)
+            Next
         End If
         ' Column widths are offered as new defaults only after a successful write.
         If blnRtn Then

@@ -150,7 +150,9 @@ Module PrintModule
             End If
 
             'フォント再設定
+            Dim oldFont As Font = tmpFont
             tmpFont = New Font(tmpFont.Name, (tmpFont.Size - 0.1))
+            If oldFont IsNot strFont Then oldFont.Dispose()
 
         End While
 
@@ -163,7 +165,9 @@ Module PrintModule
             End If
 
             'フォント再設定
+            Dim oldFont As Font = tmpFont
             tmpFont = New Font(tmpFont.Name, (tmpFont.Size - 0.1))
+            If oldFont IsNot strFont Then oldFont.Dispose()
 
         End While
 
@@ -412,7 +416,7 @@ Module PrintModule
             format.LineAlignment = StringAlignment.Center
 
             '描画範囲
-            Dim DrawRect As RectangleF = New RectangleF(DrawLeftPosition, DrawTopPosition + 0 * RowHeight, StrPer * dgvPrint.Columns(0).Width, RowHeight)
+            Dim DrawRect As RectangleF = New RectangleF(DrawLeftPosition, DrawTopPosition + 0 * RowHeight, StrPer * PrintModule.NoCellWidth, RowHeight)
             e.Graphics.DrawString(strText, GetFont(e, strText, NewFont, DrawRect), Brushes.Black, DrawRect, format)
 
             '行タイトルを描画
@@ -422,7 +426,7 @@ Module PrintModule
                 strText = (Row.Index + 1).ToString()
 
                 '描画範囲
-                DrawRect = New RectangleF(DrawLeftPosition, DrawTopPosition + (0 + Row.Index + 1) * RowHeight, StrPer * dgvPrint.Columns(0).Width, RowHeight)
+                DrawRect = New RectangleF(DrawLeftPosition, DrawTopPosition + (0 + Row.Index + 1) * RowHeight, StrPer * PrintModule.NoCellWidth, RowHeight)
                 e.Graphics.DrawString(strText, GetFont(e, strText, NewFont, DrawRect), Brushes.Black, DrawRect, format)
 
             Next
@@ -888,11 +892,16 @@ Module PrintModule
             Dim Controller As PrintController = pdDocument.PrintController
             pdDocument.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController())
 
-            '印刷
-            pdDocument.Print()
-            pdDocument.PrintController = Controller
+            Try
+                '印刷
+                pdDocument.Print()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                pdDocument.PrintController = Controller
 
-            PreviewFlag = True
+                PreviewFlag = True
+            End Try
 
         End If
 

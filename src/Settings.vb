@@ -617,8 +617,12 @@ Public Class Settings
 
         ' Elements absent from the file keep the defaults set by the field initializers. Unknown
         ' elements are skipped, so an older or newer file still loads.
-        Dim obj As Object = xml.Deserialize(fs)
-        fs.Close()
+        Dim obj As Object = Nothing
+        Try
+            obj = xml.Deserialize(fs)
+        Finally
+            fs.Close()
+        End Try
 
         Settings.Instance = DirectCast(obj, Settings)
     End Sub
@@ -653,8 +657,12 @@ Public Class Settings
 
         ' Binary deserialization does not run the constructor or field initializers. Every value,
         ' MajorVersionNo included, comes from the stream.
-        Dim obj As Object = bf.Deserialize(fs)
-        fs.Close()
+        Dim obj As Object = Nothing
+        Try
+            obj = bf.Deserialize(fs)
+        Finally
+            fs.Close()
+        End Try
 
         Settings.Instance = DirectCast(obj, Settings)
     End Sub

@@ -22,16 +22,16 @@ Public Class dlgPreview
         Dim dispWidth As Integer = 0
         Dim dispHeight As Integer = 0
 
-        ' Screens are taken as laid side by side from x = 0 in list order. With two 1920-wide
-        ' screens and the cursor at X = 2500, the first fails and the second matches, giving Left
-        ' = 1920.
+        ' The screen whose bounds hold the cursor's x gives the place and size, in whatever order
+        ' the screens are listed. With two 1920-wide screens and the cursor at X = 2500, the
+        ' second matches, giving Left = 1920.
         For Each s As Screen In Screen.AllScreens
             dispWidth = s.Bounds.Width
             dispHeight = s.Bounds.Height
-            If Cursor.Position.X < dispLeft + s.Bounds.Width Then
+            dispLeft = s.Bounds.Left
+            If Cursor.Position.X >= s.Bounds.Left AndAlso Cursor.Position.X < s.Bounds.Right Then
                 Exit For
             End If
-            dispLeft += s.Bounds.Width
         Next
 
 

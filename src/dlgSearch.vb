@@ -13,7 +13,7 @@ Public Class dlgSearch
 
         '選択中のデータグリッドビュー内でセルが選択されている場合は検索欄にそのセルの内容を復元
         Dim dgv As DataGridViewMain = frm.tcView.SelectedTab.Controls(0)
-        If dgv.CurrentCell.ColumnIndex = 0 Then
+        If dgv.CurrentCell Is Nothing OrElse dgv.CurrentCell.ColumnIndex = 0 Then
             Exit Sub
         Else
             ' Convert.ToString turns an empty cell into "", so the box is never set to Nothing.
@@ -41,7 +41,7 @@ Public Class dlgSearch
                 ' cannot contain a tab, so splitting on it gives the three parts back.
                 strFile(strFile.Length - 1) = System.IO.Path.GetFileName(FNames(j))
                 strFile(strFile.Length - 1) &= vbTab & _
-                                               FNames(j).Replace(strFile(strFile.Length - 1), "") & vbTab & _
+                                               FNames(j).Substring(0, FNames(j).Length - strFile(strFile.Length - 1).Length) & vbTab & _
                                                frm.cbFolder.Items(k)
                 ' The array always keeps one empty slot for the next file. The trim below drops
                 ' it, and with no files at all it leaves an empty array.

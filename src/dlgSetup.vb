@@ -57,12 +57,18 @@ Public Class dlgSetup
             Return
         End If
 
+        ' Folder names are joined straight onto the save path, so a path typed without the
+        ' trailing "\" gets it here.
+        If Not txtSavePath.Text.EndsWith("\") Then txtSavePath.Text &= "\"
+
         '保存先が変更されている場合
+        Dim drMove As DialogResult = DialogResult.Yes
         If Settings.Instance.SavePath <> txtSavePath.Text Then
-            ' Only Cancel stops here. Yes and No both go on, and the folder move below still runs.
-            If MessageBox.Show("保存先が変更されました。既に存在するファイルおよびフォルダを新しい保存先に移動します。よろしいですか？", _
+            ' Cancel stops here. Yes moves the files and folders below, No only changes the path.
+            drMove = MessageBox.Show("保存先が変更されました。既に存在するファイルおよびフォルダを新しい保存先に移動します。よろしいですか？", _
                                "移動確認", System.Windows.Forms.MessageBoxButtons.YesNoCancel, _
-                               System.Windows.Forms.MessageBoxIcon.Asterisk) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
+                               System.Windows.Forms.MessageBoxIcon.Asterisk)
+            If drMove = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         End If
 
         ' These values are stored before the folder step, so they are kept even if that step
@@ -128,7 +134,7 @@ Public Class dlgSetup
                                 Exit For
                             End If
                         Next
-                    Loop While System.IO.File.Exists(Settings.Instance.SavePath & strFolderName & "\")
+                    Loop While strFolderName <> row.Cells("OldFolderNameColumn").Value AndAlso System.IO.Directory.Exists(Settings.Instance.SavePath & strFolderName & "\")
                     'この処理によって変換後のフォルダ名が生成されている
                     If strFolderName <> row.Cells("OldFolderNameColumn").Value Then
                         '保存先フォルダパス
@@ -227,6 +233,7 @@ Public Class dlgSetup
 
         Settings.Instance.PrintOnlyMenu = chkPrintOnlyMenu.Checked
 
+        If drMove = DialogResult.No Then Settings.Instance.SavePath = txtSavePath.Text
         '実際にSavePathの変更が必要ならば、実行する
         If Settings.Instance.SavePath <> txtSavePath.Text Then
             '保存先変更時の処理
@@ -248,8 +255,9 @@ Public Class dlgSetup
                     System.IO.Directory.Delete(dirArray(i))
                 End If
             Next
-            ' This delete is not recursive: it succeeds once every emptied folder was deleted above.
-            System.IO.Directory.Delete(Settings.Instance.SavePath)
+            ' This delete is not recursive, so the old folder is deleted only once every emptied
+            ' folder was deleted above and nothing else is left in it.
+            If System.IO.Directory.GetFileSystemEntries(Settings.Instance.SavePath).Length = 0 Then System.IO.Directory.Delete(Settings.Instance.SavePath)
             Settings.Instance.SavePath = txtSavePath.Text
         End If
 
@@ -285,8 +293,13 @@ Public Class dlgSetup
     End Sub
     Private Sub tpGeneralTextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtSetRest1.Validating, txtSetRest2.Validating, txtMultiSetRest1.Validating, txtMultiSetRest2.Validating
         Dim tb As TextBox = CType(sender, TextBox)
-        ' The text must be numeric or CInt throws. The result is padded to two digits, for example
-        ' "5" becomes "05", while "123" stays "123".
+        ' Text that is not numeric is refused and keeps the focus in the box. A number is padded
+        ' to two digits, for example "5" becomes "05", while "123" stays "123".
+        If Not IsNumeric(tb.Text) Then
+            MessageBox.Show("正しい時間を入力してください。", "入力エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            e.Cancel = True
+            Exit Sub
+        End If
         tb.Text = CInt(tb.Text).ToString("00")
     End Sub
 
@@ -295,7 +308,7 @@ Public Class dlgSetup
         dlgFolder.Description = "保存先となるフォルダを選択してください。"
         dlgFolder.ShowNewFolderButton = True
         If System.IO.Directory.Exists(txtSavePath.Text) Then dlgFolder.SelectedPath = txtSavePath.Text
-        If dlgFolder.ShowDialog = DialogResult.Cancel Then Exit Sub
+        If dlgFolder.ShowDialog = DialogResult.Cancel Then dlgFolder.Dispose() : Exit Sub
         ' A trailing "\" is added because btnOK joins folder names straight onto this path.
         txtSavePath.Text = dlgFolder.SelectedPath & "\"
         dlgFolder.Dispose()

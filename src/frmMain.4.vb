@@ -61,6 +61,7 @@ Partial Public Class frmMain
         ' The height is 1.5 times the text height. The fixed size gives every owner-drawn tab room
         ' for the close label.
         tcView.ItemSize = New Size(CInt(gr.MeasureString("****/**/**-**", tcView.Font).Width + lblCloseButton.Width + 4), CInt(gr.MeasureString("****/**/**-**", tcView.Font).Height * 1.5))
+        gr.Dispose()
         tcView.SizeMode = TabSizeMode.Fixed   'サイズを固定
         tcView.DrawMode = TabDrawMode.OwnerDrawFixed       '自分で描画
         ' Setting -1 before 0 makes the selection really change, so the selection-change handling
@@ -300,17 +301,20 @@ Partial Public Class frmMain
 
         'インポートするフォルダパスを取得
         If fbdDiffFolder.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+            fbdDiffFolder.Dispose()
             Exit Sub
         End If
 
         'インポートして良いか確認する
         If MessageBox.Show("現在の保存先となるフォルダにVer.2.00のデータをインポートします。", "インポート確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Cancel Then
+            fbdDiffFolder.Dispose()
             Exit Sub
         End If
 
         'フォルダ選択が必要であることをチェック
         If cbFolder.SelectedIndex = -1 Then
             MessageBox.Show("保存先となるフォルダが設定されていません。フォルダ設定後、再度実行してください。", "インポートエラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            fbdDiffFolder.Dispose()
             Exit Sub
         End If
 
@@ -326,8 +330,9 @@ Partial Public Class frmMain
                 Continue For
             End If
 
-            ' SavePath must end with a path separator. File.Copy without overwrite raises an error
-            ' when the target name already exists, ending the import at that file.
+            ' SavePath must end with a path separator. A file whose name is already in the target
+            ' folder is skipped, so the data there is kept, and is not counted.
+            If File.Exists(Settings.Instance.SavePath & cbFolder.Text & "\" & strFullPath) Then Continue For
             File.Copy(strFile, Settings.Instance.SavePath & cbFolder.Text & "\" & strFullPath)
             intTransCount += 1
         Next
@@ -360,6 +365,8 @@ Partial Public Class frmMain
         ' The preview is shown only when CheckPrinter succeeds.
         If CheckPrinter() Then
             inst.ShowDialog()
+        Else
+            inst.Dispose()
         End If
     End Sub
 
@@ -389,7 +396,7 @@ Partial Public Class frmMain
         'やり直しはユーザーが選択した次を含め空白でなかったら
         tsmiRedo.Enabled = If(dgv.UndoIndex = 9 OrElse dgv(dgv.UndoIndex + 1) = "", False, True)
 
-        tsmiPaste.Enabled = (Clipboard.GetText Is Nothing = False)
+        tsmiPaste.Enabled = Clipboard.ContainsText
 
         ' With an empty grid, insert adds a single row even though no row is selected.
         tsmiRowInsert.Enabled = (dgv.SelectedRows.Count <> 0) Or (dgv.Rows.Count = 0)
@@ -498,6 +505,9 @@ Partial Public Class frmMain
         dgv.UndoFlag = True
 
         'フォーカスを移動し直す
+        If intRow > dgv.Rows.Count - 1 Then
+            intRow = dgv.Rows.Count - 1
+        End If
         dgv.CurrentCell = dgv.Rows(intRow).Cells(intCol)
 
         tspbInfo.Value += 1
@@ -723,8 +733,8 @@ Partial Public Class frmMain
             '空白行を探す（空白づめを行わない点に注意）
             Dim bolnowRead As Boolean = True
 
-            ' A row counts as blank only when CheckColumn is unchecked and every editable column
-            ' except column 0 is empty. A checked row is kept even if its text is empty.
+            ' A row counts as blank only when CheckColumn is checked and every editable column
+            ' except column 0 is empty. An unchecked row is kept even if its text is empty.
             If rowItem.Cells.Item("CheckColumn").FormattedValue = False Then
                 bolnowRead = False
             End If

@@ -130,7 +130,7 @@ Partial Public Class frmMain
                     .CurrentCell = .Rows(hit.RowIndex).Cells(hit.ColumnIndex)
                 End If
             End If
-            cmsiPaste.Enabled = Not Clipboard.GetText Is Nothing
+            cmsiPaste.Enabled = Clipboard.ContainsText
             cmsiRowInsert.Enabled = .SelectedRows.Count <> 0
             cmsiRowDelete.Enabled = .SelectedRows.Count <> 0
         End With
@@ -200,7 +200,8 @@ Partial Public Class frmMain
             Dim strTemp As String = lblMonth.Text.Replace("年", "").Replace("月", "") & Convert.ToInt16(dgvCalendar.CurrentCell.Value).ToString("00")
             strTemp &= GetFileNameFromlbFileText(lbFile.Text)
             ReadProccess(Settings.Instance.SavePath & cbFolder.Text & "\" & strTemp)
-            .ResetUndoContents()
+            ' The page may have changed above, so the undo of the page that got the file is reset.
+            CType(tcView.SelectedTab.Controls.Item(0), DataGridViewMain).ResetUndoContents()
         End With
     End Sub
     Private Sub cmsiFileDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmsiFileDelete.Click
@@ -419,7 +420,7 @@ Partial Public Class frmMain
         Dim rect As RectangleF
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
-        e.Graphics.FillRectangle(New SolidBrush(System.Drawing.SystemColors.Control), e.Bounds)
+        e.Graphics.FillRectangle(System.Drawing.SystemBrushes.Control, e.Bounds)
         ' The title is shifted left by half the close button width to leave room for the button.
         ' tpNew has no button and stays centred.
         rect = New RectangleF(e.Bounds.X - lblCloseButton.Width \ 2, e.Bounds.Y + 6, e.Bounds.Width, e.Bounds.Height - 6)

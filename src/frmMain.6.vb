@@ -234,7 +234,7 @@ Partial Public Class frmMain
             Dim FileName As String = lblMonth.Text.Replace("年", "").Replace("月", "") & Convert.ToInt16(dgvCalendar.CurrentCell.Value).ToString("00")
             FileName &= GetFileNameFromlbFileText(CStr(lbFile.Items(Counter)))
             ReadProccess(Settings.Instance.SavePath & cbFolder.Text & "\" & FileName)
-            dgv.ResetUndoContents()
+            DirectCast(tcView.SelectedTab.Controls(0), DataGridViewMain).ResetUndoContents()
         Next
     End Sub
 
@@ -255,7 +255,7 @@ Partial Public Class frmMain
         FileName &= Day.ToString("00")
         FileName &= GetFileNameFromlbFileText(lbFile.Text)
         ReadProccess(Settings.Instance.SavePath & cbFolder.Text & "\" & FileName)
-        dgv.ResetUndoContents()
+        DirectCast(tcView.SelectedTab.Controls(0), DataGridViewMain).ResetUndoContents()
     End Sub
 
     Private Sub lbFile_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lbFile.DrawItem

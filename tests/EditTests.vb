@@ -61,6 +61,8 @@ Public Class EditTests
         Assert.Equal({"50 8 1 00", "400"}, {SetOf(dgv, 0), form.txtTotal.Text})
         form.tsmiUndo.PerformClick()
         Assert.Equal({"100 4 1 30", "800"}, {SetOf(dgv, 0), form.txtTotal.Text})
+        ' Redo to the shorter grid from its last row.
+        dgv.CurrentCell = dgv.Rows(dgv.Rows.Count - 1).Cells("MenuColumn1")
         form.tsmiRedo.PerformClick()
         Assert.Equal({"50 8 1 00", "400"}, {SetOf(dgv, 0), form.txtTotal.Text})
 

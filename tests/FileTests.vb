@@ -35,13 +35,19 @@ Public Class FileTests
         form.tsmiSave.PerformClick()
         Assert.Equal({"保存エラー", "上書確認"}, Captions)
         Assert.Equal({Day & "0117381744.dat"}, Files("A"))
-        Practice(form).ChangeFlag = False
 
-        ' The list entry opens in a new tab.
+        ' The list entry opens in a new tab, since this one has changes; an edit there undoes back
+        ' to the file as opened.
         form.lbFile.SelectedIndex = 0
         form.cmsiFileOpen.PerformClick()
         Assert.Equal(Now.ToString("yyyy/MM/dd") & "-01", form.tcView.SelectedTab.Text)
         Assert.Equal("100 4 1 30", SetOf(Practice(form), 0))
+        TypeIn(Practice(form), 1, "MenuColumn1", "50")
+        form.tsmiUndo.PerformClick()
+        Assert.Equal({"100 4 1 30", ""}, {SetOf(Practice(form), 0), Shown(Practice(form), 1, "MenuColumn1")})
+        For Each Page As TabPage In form.tcView.TabPages
+            If Page IsNot form.tpNew Then DirectCast(Page.Controls(0), DataGridViewMain).ChangeFlag = False
+        Next
 
         ' 移動 to B, then 削除 there.
         GetType(ToolStripDropDown).GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.cmsFile, New Object() {New ComponentModel.CancelEventArgs()})
@@ -57,6 +63,19 @@ Public Class FileTests
         Assert.Empty(Files("B"))
         Assert.Empty(form.lbFile.Items)
         Assert.Equal({"保存エラー", "上書確認", "ファイル移動", "削除確認"}, Captions)
+
+        ' A resave with new times whose write fails keeps the file saved before; the next one
+        ' replaces it.
+        form.tsmiSave.PerformClick()
+        form.txtStartTime2.Text = "40"
+        TypeIn(Practice(form), 0, "MenuColumn1", "100")
+        IO.Directory.CreateDirectory(Settings.Instance.SavePath & "B\" & Day & "0117401746.dat")
+        Answer(DialogResult.OK, Captions)
+        form.tsmiSave.PerformClick()
+        Assert.Equal({"エラー", Day & "0117381744.dat"}, {Captions.Last(), String.Join(" ", Files("B"))})
+        IO.Directory.Delete(Settings.Instance.SavePath & "B\" & Day & "0117401746.dat")
+        form.tsmiSave.PerformClick()
+        Assert.Equal({Day & "0117401746.dat"}, Files("B"))
         form.Close()
     End Sub
 
@@ -87,6 +106,19 @@ Public Class FileTests
         Dim Prefix As String = Now.ToString("yyyy/MM/dd")
         Assert.Equal({Prefix & "-01", Prefix & "-03", "新規作成"}, form.tcView.TabPages.Cast(Of TabPage).Skip(Count - 2).Select(Function(t) t.Text))
         Assert.Equal({"100 1 1 30", "100 3 1 30"}, {SetOf(form.tcView.TabPages(Count - 2).Controls(0), 0), SetOf(Practice(form), 0)})
+        ' An edit on the second undoes back to the file as opened, and so on a file opened with a
+        ' double-click on its list entry.
+        Dim EditAndUndo = Function()
+                              TypeIn(Practice(form), 1, "MenuColumn1", "50")
+                              form.tsmiUndo.PerformClick()
+                              Practice(form).ChangeFlag = False
+                              Return SetOf(Practice(form), 0) & Shown(Practice(form), 1, "MenuColumn1")
+                          End Function
+        Assert.Equal("100 3 1 30", EditAndUndo())
+        Dim Entry As Drawing.Rectangle = form.lbFile.GetItemRectangle(0)
+        form.lbFile.SelectedIndex = 0
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.lbFile, New Object() {New MouseEventArgs(MouseButtons.Left, 2, Entry.X + 2, Entry.Y + 2, 0)})
+        Assert.Equal({Prefix & "-01", "100 1 1 30"}, {form.tcView.SelectedTab.Text, EditAndUndo()})
         form.Close()
     End Sub
 
@@ -115,6 +147,12 @@ Public Class FileTests
         form.tsmiImport.PerformClick()
         Assert.Equal(3, Captions.Count)
         Assert.Equal("インポート完了", Captions(2))
+        ' Imported again, the file already there is kept and the import still ends.
+        For i As Integer = 1 To 3
+            Answer(DialogResult.OK, Captions)
+        Next
+        form.tsmiImport.PerformClick()
+        Assert.Equal("インポート完了", Captions.Last())
 
         SelectDay(form, 3)
         Assert.Equal({"No.01 06:30-"}, form.lbFile.Items.Cast(Of String))

@@ -47,6 +47,16 @@ Public Class GridTests
         Assert.Equal("10:00:00", StartOf(dgv, 0))
         Assert.Equal("", Shown(dgv, 1, "TimeColumn1"))
         Assert.Equal("10:18:00", StartOf(dgv, 2))
+
+        ' A block on the last rows, none of them checked, adds no time: the end moves below it.
+        Dim Last As Integer = dgv.Rows.Count - 1
+        TypeSet(dgv, Last - 1, "50", "2", "1", "0")
+        TypeIn(dgv, Last - 1, "MenuColumn8", "]")
+        TypeIn(dgv, Last, "MenuColumn8", "]")
+        TypeIn(dgv, Last - 1, "MenuColumn10", "2")
+        ClickBox(dgv, Last - 1)
+        ClickBox(dgv, Last)
+        Assert.Equal({"10:18:00", "END"}, {StartOf(dgv, Last), Shown(dgv, Last, "InfomationColumn")})
         dgv.ChangeFlag = False
         form.Close()
     End Sub

@@ -29,16 +29,27 @@ Public Class SettingsTests
         Assert.True(form.pnlMember.Visible)
         Assert.Equal("伊藤", dgvMember.Rows(0).Cells("MemberColumn").Value)
 
-        ' Cancel leaves the settings and their file as they were.
+        ' Cancel leaves the settings and their file as they were. A cleared interval box is refused.
+        Dim Captions As New List(Of String)
+        Dim Check As New ComponentModel.CancelEventArgs()
         Answer(Sub(f)
                    Dim dlg As dlgSetup = DirectCast(f, dlgSetup)
                    dlg.udRowCount.Value = 30
                    dlg.chkPrintOnlyMenu.Checked = False
+                   dlg.txtSetRest1.Text = ""
+                   Answer(DialogResult.OK, Captions)
+                   GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg.txtSetRest1, New Object() {Check})
                    dlg.btnCancel.PerformClick()
                End Sub)
         form.tsmiSetup.PerformClick()
+        Assert.Equal({"入力エラー", "True"}, {String.Join(" ", Captions), CStr(Check.Cancel)})
         Settings.LoadFromBinaryFile()
         Assert.Equal({12, True}, {Settings.Instance.RowCount, Settings.Instance.PrintOnlyMenu})
+
+        ' A renamed folder whose spare name (old name and 1) is taken goes past it.
+        Setup(form, Sub(dlg) dlg.dgvFolder.Rows.Add("A1", "", 0, False))
+        Setup(form, Sub(dlg) dlg.dgvFolder.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("FolderNameColumn").Value) = "A").Cells("FolderNameColumn").Value = "C")
+        Assert.Equal({"A1", "B", "C"}, form.cbFolder.Items.Cast(Of String).OrderBy(Function(s) s))
         form.Close()
     End Sub
 
@@ -94,6 +105,22 @@ Public Class SettingsTests
         form.cbFolder.Text = "ClubA"
         SelectDay(form, Now.Day)
         Assert.Equal(1, form.lbFile.Items.Count)
+
+        ' A path typed without the last "\" gets it; a file left in the old folder keeps that folder.
+        IO.File.WriteAllText(NewPath & "readme.txt", "")
+        Dim Other As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Other")
+        IO.Directory.CreateDirectory(Other)
+        Setup(form, Sub(dlg)
+                        dlg.txtSavePath.Text = Other
+                        Answer(DialogResult.Yes, Captions)
+                    End Sub)
+        Assert.Equal({Other & "\", "True", "1"}, {Settings.Instance.SavePath, CStr(IO.File.Exists(NewPath & "readme.txt")), CStr(IO.Directory.GetFiles(Other & "\ClubA").Length)})
+        ' No changes the path and moves nothing.
+        Setup(form, Sub(dlg)
+                        dlg.txtSavePath.Text = NewPath
+                        Answer(DialogResult.No, Captions)
+                    End Sub)
+        Assert.Equal({NewPath, "1", "False"}, {Settings.Instance.SavePath, CStr(IO.Directory.GetFiles(Other & "\ClubA").Length), CStr(IO.Directory.Exists(NewPath & "ClubA"))})
         form.Close()
     End Sub
 
