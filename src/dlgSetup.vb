@@ -241,8 +241,8 @@ Public Class dlgSetup
             Dim dirArray() As String = System.IO.Directory.GetDirectories(Settings.Instance.SavePath)
             ' The folder step above works in the old SavePath, so this move has to come after it.
             ' SavePath is replaced only once the move is done. Paths are built by plain
-            ' concatenation, so txtSavePath must end with "\" (btnSavePath_Click adds it). Only
-            ' *.dat files are moved.
+            ' concatenation, so txtSavePath must end with "\", which the top of this handler sees
+            ' to. Only *.dat files are moved.
             For i As Integer = 0 To dirArray.Length - 1
                 System.IO.Directory.CreateDirectory(txtSavePath.Text & System.IO.Path.GetFileName(dirArray(i)))
                 For Each File As String In System.IO.Directory.GetFiles(dirArray(i), "*.dat")
