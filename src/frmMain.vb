@@ -1,4 +1,9 @@
 #Region "Using defines"
+Imports System
+Imports System.Data.OleDb
+Imports System.Runtime
+Imports System.Drawing.Printing
+Imports System.Runtime.InteropServices.Marshal
 Imports System.ComponentModel
 #End Region
 
