@@ -64,10 +64,10 @@ Public Class ClipboardClass
         If _dgv.IsDisposed Then Exit Sub
         ' If the top-left cell is already black, the range is treated as already reset.
         If _dgv.Rows(_Top).Cells(_Left).Style.ForeColor = Color.Black Then Exit Sub
-        x2 = Right() : y2 = Bottom()
+        y2 = Right() : x2 = Bottom()
 
-        For y = _Left To x2
-            For x = _Top To y2
+        For y = _Left To y2
+            For x = _Top To x2
                 _dgv.Rows(x).Cells(y).Style.ForeColor = Color.Black
                 ' Cells are emptied only for a range captured in Silver; any other color is just
                 ' reset to black.

@@ -24,7 +24,7 @@ Public Class DataGridViewCalendar
     End Sub
 
 
-    Private Sub DataGridViewEX_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles MyClass.CellPainting
+    Private Sub DataGridViewCalendar_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles MyClass.CellPainting
         Dim fmt As TextFormatFlags
         'ヘッダーのところであれば中断
         If 0 > e.ColumnIndex Or 0 > e.RowIndex Then

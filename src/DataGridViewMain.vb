@@ -356,7 +356,6 @@ Public Class DataGridViewMain
         ' 以下は DataGridView にチェックボックスを追加するために必要な設定
         AddHandler checkBox.CheckedChanged, AddressOf CheckBox_CheckedChanged
 
-        Dim columnIndex As Integer = 0
         ' ヘッダのセルの表示範囲を取得
         Dim headerCellRect As Rectangle = Me.GetCellDisplayRectangle(Me.Columns("CheckColumn").Index, -1, True)
         ' チェックボックスの表示範囲を取得

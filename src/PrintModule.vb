@@ -90,16 +90,16 @@ Module PrintModule
         Dim PaperHeight As Integer '用紙高さ
 
         '用紙の物理サイズと解像度の取得
-        Dim LengthAsDotsPerInchX As Integer = GetDeviceCaps(PrintHandle, HORZSIZE)
-        Dim PaperDpiX As Integer = GetDeviceCaps(PrintHandle, HORZRES) '水平方向の解像度
-        Dim LengthAsDotsPerInchY As Integer = GetDeviceCaps(PrintHandle, VERTSIZE)
-        Dim PaperDpiY As Integer = GetDeviceCaps(PrintHandle, VERTRES) '垂直方向の解像度
+        Dim PrintableWidthMm As Integer = GetDeviceCaps(PrintHandle, HORZSIZE)
+        Dim PrintableWidthDots As Integer = GetDeviceCaps(PrintHandle, HORZRES) '水平方向の解像度
+        Dim PrintableHeightMm As Integer = GetDeviceCaps(PrintHandle, VERTSIZE)
+        Dim PrintableHeightDots As Integer = GetDeviceCaps(PrintHandle, VERTRES) '垂直方向の解像度
 
         ' HORZSIZE returns millimeters and HORZRES returns device pixels of the printable area, so
-        ' mx and my are pixels per millimeter whatever the names say. Every PrintMargin field
+        ' mx and my are pixels per millimeter. Every PrintMargin field
         ' below ends up in millimeters. Example: 4800 px over 203 mm gives about 23.6 px/mm.
-        Dim mx As Single = PaperDpiX / LengthAsDotsPerInchX 'デバイス単位への変換に必要な倍数
-        Dim my As Single = PaperDpiY / LengthAsDotsPerInchY
+        Dim mx As Single = PrintableWidthDots / PrintableWidthMm 'デバイス単位への変換に必要な倍数
+        Dim my As Single = PrintableHeightDots / PrintableHeightMm
 
         '印刷可能範囲(単位:デバイス単位)取得後論理座標へ変換
         'Left/Top
@@ -117,8 +117,8 @@ Module PrintModule
 
         ' The unprintable right strip is the paper width minus the left offset minus the printable
         ' width, all in millimeters. Example: 210 - 4 - 203 leaves 3 mm.
-        Ret.Right = Ret.PaperWidth - Ret.Left - LengthAsDotsPerInchX '余白+制限印刷幅=用紙幅
-        Ret.Bottom = Ret.PaperHeight - Ret.Top - LengthAsDotsPerInchY '余白+制限印刷高さ=用紙高さ
+        Ret.Right = Ret.PaperWidth - Ret.Left - PrintableWidthMm '余白+制限印刷幅=用紙幅
+        Ret.Bottom = Ret.PaperHeight - Ret.Top - PrintableHeightMm '余白+制限印刷高さ=用紙高さ
 
         pe.Graphics.ReleaseHdc(PrintHandle) 'グラフィックス・オブジェクトで現在使用中のデバイスコンテキストの解放
 
@@ -457,7 +457,7 @@ Module PrintModule
                     format.Alignment = StringAlignment.Far
                 End If
 
-                strText = Convert.ToString(col.HeaderText)
+                strText = col.HeaderText
 
                 '描画範囲
                 DrawRect = New RectangleF(DrawLeftPosition + NoCellWidth, DrawTopPosition + 0 * RowHeight, StrPer * col.Width, RowHeight)
@@ -570,9 +570,9 @@ Module PrintModule
 
                     'グリッドの行数をコントロールの行数に設定
                     DrawRow = IIf(dgvEGY.Rows.Count < MIN_ROW_COUNT_DGVTOTAL, MIN_ROW_COUNT_DGVTOTAL, dgvEGY.Rows.Count)
-                    Dim DrawHeigh As Single = RowHeight * StringOffsetPer * DrawRow
+                    Dim DrawHeight As Single = RowHeight * StringOffsetPer * DrawRow
 
-                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeigh, DrawRect.Width, DrawHeigh)
+                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeight, DrawRect.Width, DrawHeight)
                     DrawGrid(e, NewFont, DrawRect, RowHeight, StringOffsetPer, dgvEGY, DrawRow, 0)
 
                     DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - RowHeight * OffsetPer, DrawRect.Width, RowHeight * OffsetPer)
@@ -586,9 +586,9 @@ Module PrintModule
 
                     'グリッドの行数をコントロールの行数に設定
                     DrawRow = IIf(dgvSKP.Rows.Count < MIN_ROW_COUNT_DGVTOTAL, MIN_ROW_COUNT_DGVTOTAL, dgvSKP.Rows.Count)
-                    Dim DrawHeigh As Single = RowHeight * StringOffsetPer * DrawRow
+                    Dim DrawHeight As Single = RowHeight * StringOffsetPer * DrawRow
 
-                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeigh, DrawRect.Width, DrawHeigh)
+                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeight, DrawRect.Width, DrawHeight)
                     DrawGrid(e, NewFont, DrawRect, RowHeight, StringOffsetPer, dgvSKP, DrawRow, 0)
 
                     DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - RowHeight * OffsetPer, DrawRect.Width, RowHeight * OffsetPer)
@@ -600,9 +600,9 @@ Module PrintModule
 
                     'グリッドの行数をコントロールの行数に設定
                     DrawRow = IIf(dgvSTK.Rows.Count < MIN_ROW_COUNT_DGVTOTAL, MIN_ROW_COUNT_DGVTOTAL, dgvSTK.Rows.Count)
-                    Dim DrawHeigh As Single = RowHeight * StringOffsetPer * DrawRow
+                    Dim DrawHeight As Single = RowHeight * StringOffsetPer * DrawRow
 
-                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeigh, DrawRect.Width, DrawHeigh)
+                    DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - DrawHeight, DrawRect.Width, DrawHeight)
                     DrawGrid(e, NewFont, DrawRect, RowHeight, StringOffsetPer, dgvSTK, DrawRow, 0)
 
                     DrawRect = New RectangleF(DrawRect.X, DrawRect.Y - RowHeight * OffsetPer, DrawRect.Width, RowHeight * OffsetPer)
@@ -627,9 +627,9 @@ Module PrintModule
 
                     ' The last row of dgvMember is not counted, matching DrawGrid, which never
                     ' prints it. Up to 10 members use a single column of 10 numbered rows.
-                    If dgvMember.Rows.Count - 1 <= 10 Then
+                    If dgvMember.Rows.Count - 1 <= MIN_ROW_COUNT_DGVMEMBER Then
 
-                        Dim MemberCount As Integer = 10 '列内の行数
+                        Dim MemberCount As Integer = MIN_ROW_COUNT_DGVMEMBER '列内の行数
 
                         RowHeight = View2Height / MemberCount
 
@@ -644,13 +644,13 @@ Module PrintModule
                         ' and 16 to 30 on the right. Past 40 members only the first 40 print.
                         For MemberCount As Integer = 2 To 4
 
-                            If MemberCount = 4 And (dgvMember.Rows.Count - 1 > 10 * MemberCount) Then
+                            If MemberCount = 4 And (dgvMember.Rows.Count - 1 > MIN_ROW_COUNT_DGVMEMBER * MemberCount) Then
                                 ' This notice appears every time the page is rendered, preview
                                 ' included.
                                 MessageBox.Show("表示される選手は40名までとなります。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
 
-                            If dgvMember.Rows.Count - 1 <= 10 * MemberCount Or MemberCount = 4 Then
+                            If dgvMember.Rows.Count - 1 <= MIN_ROW_COUNT_DGVMEMBER * MemberCount Or MemberCount = 4 Then
 
                                 Dim ColCount As Integer = MIN_ROW_COUNT_DGVMEMBER / 2 * MemberCount '列内の行数
 
@@ -869,8 +869,6 @@ Module PrintModule
         If Not CheckPrinter() Then Exit Sub
 
         Dim pdUserSetting As New PrintDialog
-
-        pdUserSetting = New PrintDialog()
         pdUserSetting.Document = pdDocument
         pdUserSetting.PrinterSettings = pdDocument.PrinterSettings
         pdUserSetting.AllowSomePages = True

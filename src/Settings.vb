@@ -701,13 +701,11 @@ Public Class Settings
         ' For a CompanyName of "C" and a ProductName of "P", the result is
         ' "<ApplicationData>\C\P\P.config". Both names come from the assembly attributes, so
         ' changing either moves the file.
-        Dim settingPath As String =
-            System.IO.Path.Combine(
+        Return System.IO.Path.Combine(
                 System.IO.Path.Combine(
                     System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),
                     System.Windows.Forms.Application.CompanyName + "\" + System.Windows.Forms.Application.ProductName),
                 System.Windows.Forms.Application.ProductName + ".config")
-        Return settingPath
     End Function
 
     ''' <summary> 設定ファイルを旧フォルダからデータフォルダへ移動する </summary>

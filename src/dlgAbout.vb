@@ -3,7 +3,6 @@ Public NotInheritable Class dlgAbout
     Private Sub dlgAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'リソースをもとにダイアログを初期化します。
-        Dim Version As Version = My.Application.Info.Version
         lblProductName.Text = My.Application.Info.ProductName
         ' The designer text "Ver.  {0}.{1:00}" is the format, and it is overwritten here; the
         ' minor part is padded to two digits, so version 2.5 shows "Ver.  2.05".

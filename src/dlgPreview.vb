@@ -85,7 +85,6 @@ Public Class dlgPreview
         ppcPreview.InvalidatePreview()
     End Sub
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-        dgvPrint = dgvPrint
         Print()
     End Sub
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click

@@ -23,20 +23,14 @@ Public Class dlgSearch
     Private Sub dlgSearch_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ReDim strFile(0)
 
-        Dim FLength As Integer 'コンテキストメニューフォルダの総数
-        FLength = frm.cbFolder.Items.Count - 1
-
-        For k As Integer = 0 To FLength
+        For k As Integer = 0 To frm.cbFolder.Items.Count - 1 'コンテキストメニューフォルダの総数
             'フォルダ内ファイル一覧を取得
             Dim FNames() As String = _
               System.IO.Directory.GetFiles(Settings.Instance().SavePath & _
                                            frm.cbFolder.Items(k) & "\")
 
-            Dim FLength2 As Integer 'フォルダ内ファイルの数  
-            FLength2 = FNames.Length - 1
-
             '目的のフォルダから本文及びファイル名を取得
-            For j As Integer = 0 To FLength2 'フォルダ内ファイル数を繰り返し
+            For j As Integer = 0 To FNames.Length - 1 'フォルダ内ファイル数を繰り返し
                 ' Each entry is "file name<Tab>directory<Tab>folder name". Windows file names
                 ' cannot contain a tab, so splitting on it gives the three parts back.
                 strFile(strFile.Length - 1) = System.IO.Path.GetFileName(FNames(j))

@@ -32,9 +32,9 @@ Partial Class dlgSetup
         Me.udRowCount = New System.Windows.Forms.NumericUpDown()
         Me.lblRowCount = New System.Windows.Forms.Label()
         Me.txtMultiSetRest1 = New System.Windows.Forms.TextBox()
-        Me.lbllMultiSetRest1 = New System.Windows.Forms.Label()
+        Me.lblMultiSetRest1 = New System.Windows.Forms.Label()
         Me.txtSetRest1 = New System.Windows.Forms.TextBox()
-        Me.lbllMultiSetRest = New System.Windows.Forms.Label()
+        Me.lblMultiSetRest = New System.Windows.Forms.Label()
         Me.txtMultiSetRest2 = New System.Windows.Forms.TextBox()
         Me.lblSetRest1 = New System.Windows.Forms.Label()
         Me.txtSetRest2 = New System.Windows.Forms.TextBox()
@@ -120,9 +120,9 @@ Partial Class dlgSetup
         Me.tpGeneral.Controls.Add(Me.udRowCount)
         Me.tpGeneral.Controls.Add(Me.lblRowCount)
         Me.tpGeneral.Controls.Add(Me.txtMultiSetRest1)
-        Me.tpGeneral.Controls.Add(Me.lbllMultiSetRest1)
+        Me.tpGeneral.Controls.Add(Me.lblMultiSetRest1)
         Me.tpGeneral.Controls.Add(Me.txtSetRest1)
-        Me.tpGeneral.Controls.Add(Me.lbllMultiSetRest)
+        Me.tpGeneral.Controls.Add(Me.lblMultiSetRest)
         Me.tpGeneral.Controls.Add(Me.txtMultiSetRest2)
         Me.tpGeneral.Controls.Add(Me.lblSetRest1)
         Me.tpGeneral.Controls.Add(Me.txtSetRest2)
@@ -211,14 +211,14 @@ Partial Class dlgSetup
         Me.txtMultiSetRest1.Text = "12"
         Me.txtMultiSetRest1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'lbllMultiSetRest1
+        'lblMultiSetRest1
         '
-        Me.lbllMultiSetRest1.Location = New System.Drawing.Point(161, 80)
-        Me.lbllMultiSetRest1.Name = "lbllMultiSetRest1"
-        Me.lbllMultiSetRest1.Size = New System.Drawing.Size(8, 18)
-        Me.lbllMultiSetRest1.TabIndex = 11
-        Me.lbllMultiSetRest1.Text = ":"
-        Me.lbllMultiSetRest1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblMultiSetRest1.Location = New System.Drawing.Point(161, 80)
+        Me.lblMultiSetRest1.Name = "lblMultiSetRest1"
+        Me.lblMultiSetRest1.Size = New System.Drawing.Size(8, 18)
+        Me.lblMultiSetRest1.TabIndex = 11
+        Me.lblMultiSetRest1.Text = ":"
+        Me.lblMultiSetRest1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtSetRest1
         '
@@ -230,14 +230,14 @@ Partial Class dlgSetup
         Me.txtSetRest1.Text = "12"
         Me.txtSetRest1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'lbllMultiSetRest
+        'lblMultiSetRest
         '
-        Me.lbllMultiSetRest.Location = New System.Drawing.Point(16, 80)
-        Me.lbllMultiSetRest.Name = "lbllMultiSetRest"
-        Me.lbllMultiSetRest.Size = New System.Drawing.Size(120, 18)
-        Me.lbllMultiSetRest.TabIndex = 2
-        Me.lbllMultiSetRest.Text = "マルチセットインターバル"
-        Me.lbllMultiSetRest.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblMultiSetRest.Location = New System.Drawing.Point(16, 80)
+        Me.lblMultiSetRest.Name = "lblMultiSetRest"
+        Me.lblMultiSetRest.Size = New System.Drawing.Size(120, 18)
+        Me.lblMultiSetRest.TabIndex = 2
+        Me.lblMultiSetRest.Text = "マルチセットインターバル"
+        Me.lblMultiSetRest.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'txtMultiSetRest2
         '
@@ -585,8 +585,8 @@ Partial Class dlgSetup
     Friend WithEvents lblSetRest As System.Windows.Forms.Label
     Friend WithEvents txtSetRest2 As System.Windows.Forms.TextBox
     Friend WithEvents txtMultiSetRest1 As System.Windows.Forms.TextBox
-    Friend WithEvents lbllMultiSetRest1 As System.Windows.Forms.Label
-    Friend WithEvents lbllMultiSetRest As System.Windows.Forms.Label
+    Friend WithEvents lblMultiSetRest1 As System.Windows.Forms.Label
+    Friend WithEvents lblMultiSetRest As System.Windows.Forms.Label
     Friend WithEvents txtMultiSetRest2 As System.Windows.Forms.TextBox
     Friend WithEvents lblRowCount As System.Windows.Forms.Label
     Friend WithEvents udRowCount As System.Windows.Forms.NumericUpDown

@@ -39,14 +39,11 @@ Public Class dlgSetup
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim strOldFolderName As String
         Dim strFolderName As String
         Dim strOldPath As String
         Dim strNewPath As String
 
         Dim strMemberList As String
-        Dim strArray() As String
-        Dim strdgvRowString() As String
 
         ' The path is checked before anything is written to Settings, so a bad path leaves every
         ' setting unchanged.
@@ -321,24 +318,24 @@ Public Class dlgSetup
         '右クリックされたオブジェクトにフォーカスする
         dgvFolder.Select()
 
-        Dim i As Point = dgvFolder.PointToClient(Control.MousePosition)
-        Dim j As DataGridView.HitTestInfo = dgvFolder.HitTest(i.X, i.Y)
+        Dim point As Point = dgvFolder.PointToClient(Control.MousePosition)
+        Dim hit As DataGridView.HitTestInfo = dgvFolder.HitTest(point.X, point.Y)
         '追加行を右クリックした場合メニューを表示しない。
-        If j.RowIndex = -1 Or j.RowIndex = dgvFolder.Rows.Count - 1 Then
+        If hit.RowIndex = -1 Or hit.RowIndex = dgvFolder.Rows.Count - 1 Then
             e.Cancel = True
         Else
             '行ヘッダーを右クリックした場合、クリックした行が選択されていなければ全選択を解除後クリックした行を選択する。
             '選択されていればそのまま
-            If j.ColumnIndex = -1 Then
-                If dgvFolder.SelectedRows.Contains(dgvFolder.Rows(j.RowIndex)) = False Then
-                    dgvFolder.CurrentCell = dgvFolder.Rows(j.RowIndex).Cells("CheckColumn")
-                    dgvFolder.Rows(j.RowIndex).Selected = True
+            If hit.ColumnIndex = -1 Then
+                If dgvFolder.SelectedRows.Contains(dgvFolder.Rows(hit.RowIndex)) = False Then
+                    dgvFolder.CurrentCell = dgvFolder.Rows(hit.RowIndex).Cells("CheckColumn")
+                    dgvFolder.Rows(hit.RowIndex).Selected = True
                 End If
             Else
                 'クリックしたセルが選択されていなければ全選択を解除後クリックしたセルを選択する。
                 '選択されていればそのまま
-                If dgvFolder.SelectedCells.Contains(dgvFolder.Rows(j.RowIndex).Cells(j.ColumnIndex)) = False Then
-                    dgvFolder.CurrentCell = dgvFolder.Rows(j.RowIndex).Cells(j.ColumnIndex)
+                If dgvFolder.SelectedCells.Contains(dgvFolder.Rows(hit.RowIndex).Cells(hit.ColumnIndex)) = False Then
+                    dgvFolder.CurrentCell = dgvFolder.Rows(hit.RowIndex).Cells(hit.ColumnIndex)
                 End If
             End If
         End If
@@ -520,24 +517,24 @@ Public Class dlgSetup
         '右クリックされたオブジェクトにフォーカスする
         dgv.Select()
 
-        Dim i As Point = dgv.PointToClient(Control.MousePosition)
-        Dim j As DataGridView.HitTestInfo = dgv.HitTest(i.X, i.Y)
+        Dim point As Point = dgv.PointToClient(Control.MousePosition)
+        Dim hit As DataGridView.HitTestInfo = dgv.HitTest(point.X, point.Y)
         '追加行を右クリックした場合メニューを表示しない。
-        If j.RowIndex = -1 Or j.RowIndex = dgv.Rows.Count - 1 Then
+        If hit.RowIndex = -1 Or hit.RowIndex = dgv.Rows.Count - 1 Then
             e.Cancel = True
         Else
             '行ヘッダーを右クリックした場合、クリックした行が選択されていなければ全選択を解除後クリックした行を選択する。
             '選択されていればそのまま
-            If j.ColumnIndex = -1 Then
-                If dgv.SelectedRows.Contains(dgv.Rows(j.RowIndex)) = False Then
-                    dgv.CurrentCell = dgv.Rows(j.RowIndex).Cells("CheckColumn")
-                    dgv.Rows(j.RowIndex).Selected = True
+            If hit.ColumnIndex = -1 Then
+                If dgv.SelectedRows.Contains(dgv.Rows(hit.RowIndex)) = False Then
+                    dgv.CurrentCell = dgv.Rows(hit.RowIndex).Cells("CheckColumn")
+                    dgv.Rows(hit.RowIndex).Selected = True
                 End If
             Else
                 'クリックしたセルが選択されていなければ全選択を解除後クリックしたセルを選択する。
                 '選択されていればそのまま
-                If dgv.SelectedCells.Contains(dgv.Rows(j.RowIndex).Cells(j.ColumnIndex)) = False Then
-                    dgv.CurrentCell = dgv.Rows(j.RowIndex).Cells(j.ColumnIndex)
+                If dgv.SelectedCells.Contains(dgv.Rows(hit.RowIndex).Cells(hit.ColumnIndex)) = False Then
+                    dgv.CurrentCell = dgv.Rows(hit.RowIndex).Cells(hit.ColumnIndex)
                 End If
             End If
         End If

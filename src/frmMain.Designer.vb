@@ -112,9 +112,9 @@ Partial Class frmMain
         Me.txtTotal = New System.Windows.Forms.TextBox()
         Me.lblTotal1 = New System.Windows.Forms.Label()
         Me.pnlMultiSetRest = New System.Windows.Forms.Panel()
-        Me.lbllMultiSetRest = New System.Windows.Forms.Label()
+        Me.lblMultiSetRest = New System.Windows.Forms.Label()
         Me.txtMultiSetRest1 = New System.Windows.Forms.TextBox()
-        Me.lbllMultiSetRest1 = New System.Windows.Forms.Label()
+        Me.lblMultiSetRest1 = New System.Windows.Forms.Label()
         Me.txtMultiSetRest2 = New System.Windows.Forms.TextBox()
         Me.pnlSetRest = New System.Windows.Forms.Panel()
         Me.lblSetRest = New System.Windows.Forms.Label()
@@ -131,7 +131,7 @@ Partial Class frmMain
         Me.txtStartTime1 = New System.Windows.Forms.TextBox()
         Me.lblStartTime1 = New System.Windows.Forms.Label()
         Me.txtStartTime2 = New System.Windows.Forms.TextBox()
-        Me.ｐｎｌNumber = New System.Windows.Forms.Panel()
+        Me.pnlNumber = New System.Windows.Forms.Panel()
         Me.lblNumber = New System.Windows.Forms.Label()
         Me.udNumber = New System.Windows.Forms.NumericUpDown()
         Me.pnlDate = New System.Windows.Forms.Panel()
@@ -189,7 +189,7 @@ Partial Class frmMain
         Me.pnlSetRest.SuspendLayout()
         Me.pnlEndTime.SuspendLayout()
         Me.pnlStartTime.SuspendLayout()
-        Me.ｐｎｌNumber.SuspendLayout()
+        Me.pnlNumber.SuspendLayout()
         CType(Me.udNumber, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlDate.SuspendLayout()
         Me.pnlInfomation1.SuspendLayout()
@@ -1010,7 +1010,7 @@ Partial Class frmMain
         Me.pnlInfomation.Controls.Add(Me.pnlSetRest)
         Me.pnlInfomation.Controls.Add(Me.pnlEndTime)
         Me.pnlInfomation.Controls.Add(Me.pnlStartTime)
-        Me.pnlInfomation.Controls.Add(Me.ｐｎｌNumber)
+        Me.pnlInfomation.Controls.Add(Me.pnlNumber)
         Me.pnlInfomation.Controls.Add(Me.pnlDate)
         Me.pnlInfomation.Controls.Add(Me.pnlInfomation1)
         Me.pnlInfomation.Dock = System.Windows.Forms.DockStyle.Top
@@ -1067,9 +1067,9 @@ Partial Class frmMain
         '
         'pnlMultiSetRest
         '
-        Me.pnlMultiSetRest.Controls.Add(Me.lbllMultiSetRest)
+        Me.pnlMultiSetRest.Controls.Add(Me.lblMultiSetRest)
         Me.pnlMultiSetRest.Controls.Add(Me.txtMultiSetRest1)
-        Me.pnlMultiSetRest.Controls.Add(Me.lbllMultiSetRest1)
+        Me.pnlMultiSetRest.Controls.Add(Me.lblMultiSetRest1)
         Me.pnlMultiSetRest.Controls.Add(Me.txtMultiSetRest2)
         Me.pnlMultiSetRest.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlMultiSetRest.Location = New System.Drawing.Point(4, 176)
@@ -1078,15 +1078,15 @@ Partial Class frmMain
         Me.pnlMultiSetRest.Size = New System.Drawing.Size(202, 28)
         Me.pnlMultiSetRest.TabIndex = 21
         '
-        'lbllMultiSetRest
+        'lblMultiSetRest
         '
-        Me.lbllMultiSetRest.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lbllMultiSetRest.Location = New System.Drawing.Point(0, 5)
-        Me.lbllMultiSetRest.Name = "lbllMultiSetRest"
-        Me.lbllMultiSetRest.Size = New System.Drawing.Size(145, 18)
-        Me.lbllMultiSetRest.TabIndex = 12
-        Me.lbllMultiSetRest.Text = "マルチセットインターバル"
-        Me.lbllMultiSetRest.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblMultiSetRest.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblMultiSetRest.Location = New System.Drawing.Point(0, 5)
+        Me.lblMultiSetRest.Name = "lblMultiSetRest"
+        Me.lblMultiSetRest.Size = New System.Drawing.Size(145, 18)
+        Me.lblMultiSetRest.TabIndex = 12
+        Me.lblMultiSetRest.Text = "マルチセットインターバル"
+        Me.lblMultiSetRest.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'txtMultiSetRest1
         '
@@ -1099,15 +1099,15 @@ Partial Class frmMain
         Me.txtMultiSetRest1.Text = "12"
         Me.txtMultiSetRest1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'lbllMultiSetRest1
+        'lblMultiSetRest1
         '
-        Me.lbllMultiSetRest1.Dock = System.Windows.Forms.DockStyle.Right
-        Me.lbllMultiSetRest1.Location = New System.Drawing.Point(170, 5)
-        Me.lbllMultiSetRest1.Name = "lbllMultiSetRest1"
-        Me.lbllMultiSetRest1.Size = New System.Drawing.Size(8, 18)
-        Me.lbllMultiSetRest1.TabIndex = 11
-        Me.lbllMultiSetRest1.Text = ":"
-        Me.lbllMultiSetRest1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblMultiSetRest1.Dock = System.Windows.Forms.DockStyle.Right
+        Me.lblMultiSetRest1.Location = New System.Drawing.Point(170, 5)
+        Me.lblMultiSetRest1.Name = "lblMultiSetRest1"
+        Me.lblMultiSetRest1.Size = New System.Drawing.Size(8, 18)
+        Me.lblMultiSetRest1.TabIndex = 11
+        Me.lblMultiSetRest1.Text = ":"
+        Me.lblMultiSetRest1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtMultiSetRest2
         '
@@ -1287,16 +1287,16 @@ Partial Class frmMain
         Me.txtStartTime2.Text = "09"
         Me.txtStartTime2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
-        'ｐｎｌNumber
+        'pnlNumber
         '
-        Me.ｐｎｌNumber.Controls.Add(Me.lblNumber)
-        Me.ｐｎｌNumber.Controls.Add(Me.udNumber)
-        Me.ｐｎｌNumber.Dock = System.Windows.Forms.DockStyle.Top
-        Me.ｐｎｌNumber.Location = New System.Drawing.Point(4, 64)
-        Me.ｐｎｌNumber.Name = "ｐｎｌNumber"
-        Me.ｐｎｌNumber.Padding = New System.Windows.Forms.Padding(0, 5, 0, 5)
-        Me.ｐｎｌNumber.Size = New System.Drawing.Size(202, 28)
-        Me.ｐｎｌNumber.TabIndex = 16
+        Me.pnlNumber.Controls.Add(Me.lblNumber)
+        Me.pnlNumber.Controls.Add(Me.udNumber)
+        Me.pnlNumber.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnlNumber.Location = New System.Drawing.Point(4, 64)
+        Me.pnlNumber.Name = "pnlNumber"
+        Me.pnlNumber.Padding = New System.Windows.Forms.Padding(0, 5, 0, 5)
+        Me.pnlNumber.Size = New System.Drawing.Size(202, 28)
+        Me.pnlNumber.TabIndex = 16
         '
         'lblNumber
         '
@@ -1642,7 +1642,7 @@ Partial Class frmMain
         Me.pnlEndTime.PerformLayout()
         Me.pnlStartTime.ResumeLayout(False)
         Me.pnlStartTime.PerformLayout()
-        Me.ｐｎｌNumber.ResumeLayout(False)
+        Me.pnlNumber.ResumeLayout(False)
         CType(Me.udNumber, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlDate.ResumeLayout(False)
         Me.pnlInfomation1.ResumeLayout(False)

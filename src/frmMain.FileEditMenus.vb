@@ -323,17 +323,17 @@ Partial Public Class frmMain
         Dim intTransCount As Integer = 0
         For Each strFile As String In strFiles
 
-            Dim strFullPath As String = Path.GetFileName(strFile)
+            Dim strFileName As String = Path.GetFileName(strFile)
 
             'ファイル名が日付形式であるかをチェック
-            If (strFullPath.Length <> 14) OrElse (Not IsDate(strFullPath.Insert(6, "/").Insert(4, "/").Substring(0, 10))) Then
+            If (strFileName.Length <> 14) OrElse (Not IsDate(strFileName.Insert(6, "/").Insert(4, "/").Substring(0, 10))) Then
                 Continue For
             End If
 
             ' SavePath must end with a path separator. A file whose name is already in the target
             ' folder is skipped, so the data there is kept, and is not counted.
-            If File.Exists(Settings.Instance.SavePath & cbFolder.Text & "\" & strFullPath) Then Continue For
-            File.Copy(strFile, Settings.Instance.SavePath & cbFolder.Text & "\" & strFullPath)
+            If File.Exists(Settings.Instance.SavePath & cbFolder.Text & "\" & strFileName) Then Continue For
+            File.Copy(strFile, Settings.Instance.SavePath & cbFolder.Text & "\" & strFileName)
             intTransCount += 1
         Next
         MessageBox.Show(intTransCount.ToString & " 件のVer.2.00データをインポートしました。", "インポート完了")
@@ -404,8 +404,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub miEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles miEdit.DropDownClosed
-
-        Dim dgv As DataGridViewMain = CType(tcView.SelectedTab.Controls(0), DataGridViewMain)
 
         ' Undo and Redo are enabled again once the menu closes so their shortcut keys still reach
         ' the click handlers. Those handlers repeat the UndoIndex checks themselves.
@@ -731,26 +729,26 @@ Partial Public Class frmMain
         For Each rowItem As DataGridViewRow In dgv.Rows
 
             '空白行を探す（空白づめを行わない点に注意）
-            Dim bolnowRead As Boolean = True
+            Dim bolBlankRow As Boolean = True
 
             ' A row counts as blank only when CheckColumn is checked and every editable column
             ' except column 0 is empty. An unchecked row is kept even if its text is empty.
             If rowItem.Cells.Item("CheckColumn").FormattedValue = False Then
-                bolnowRead = False
+                bolBlankRow = False
             End If
 
-            If bolnowRead Then
+            If bolBlankRow Then
                 For Each colItem As DataGridViewColumn In dgv.Columns
                     If colItem.ReadOnly Or colItem.Index = 0 Then Continue For
 
                     If Convert.ToString(rowItem.Cells(colItem.Index).Value) <> "" Then
-                        bolnowRead = False
+                        bolBlankRow = False
                         Exit For
                     End If
                 Next
             End If
 
-            If bolnowRead = False Then
+            If bolBlankRow = False Then
                 For Each colItem As DataGridViewColumn In dgv.Columns
                     If colItem.ReadOnly Then Continue For
 

@@ -166,8 +166,6 @@ Partial Public Class frmMain
             ' excluded. The check is also skipped when that cell is already red.
             If IsHoliday AndAlso SelectCol <> 0 AndAlso SelectRow > 0 AndAlso dgvCalendar.Rows(SelectRow).Cells(SelectCol).Style.ForeColor <> Color.Red Then
                 Dim SelectDt As Date = dt.AddDays(-2)
-                Dim SelectDate As String = Format(SelectDt, "yyyy"), SelectDtHD As String = Format(SelectDt, "MM月dd日")
-                Dim SelectWeekday As Integer = Weekday(SelectDt, Microsoft.VisualBasic.FirstDayOfWeek.Sunday)
                 IsHoliday = GetHolidayName(SelectDt)
                 If IsHoliday Then dgvCalendar.Rows(SelectRow).Cells(SelectCol).Style.ForeColor = Color.Red
             End If
@@ -228,7 +226,6 @@ Partial Public Class frmMain
         ' Opens every practice listed for the day. A new tab is made for each file unless the
         ' selected tab is an unchanged new-practice tab.
         For Counter As Int32 = 0 To lbFile.Items.Count - 1
-            Dim dgv As DataGridViewMain = DirectCast(tcView.SelectedTab.Controls(0), DataGridViewMain)
             If Not (tcView.SelectedTab.Text.Contains("新規練習") And Not DirectCast(tcView.SelectedTab.Controls(0), DataGridViewMain).ChangeFlag) Then SetNewTabPage()
 
             Dim FileName As String = lblMonth.Text.Replace("年", "").Replace("月", "") & Convert.ToInt16(dgvCalendar.CurrentCell.Value).ToString("00")
@@ -244,7 +241,6 @@ Partial Public Class frmMain
         Dim i As Integer = lbFile.IndexFromPoint(e.X, e.Y)
         ' IndexFromPoint returns -1 when the click falls below the last item.
         If i = -1 Then Exit Sub
-        Dim dgv As DataGridViewMain = DirectCast(tcView.SelectedTab.Controls(0), DataGridViewMain)
 
         ' The current tab is reused only when it is the new-practice tab and has no changes, so
         ' edited work is never overwritten by the load.
@@ -268,7 +264,7 @@ Partial Public Class frmMain
         sf.LineAlignment = StringAlignment.Center
 
         Dim r As New RectangleF(e.Bounds.X, e.Bounds.Y, _
-            e.Bounds.Width, CSng(e.Bounds.Height))
+            e.Bounds.Width, e.Bounds.Height)
 
         e.Graphics.DrawString(CStr(lbFile.Items(e.Index)), e.Font, _
             Brushes.Black, r, sf)
@@ -314,7 +310,7 @@ Partial Public Class frmMain
         Settings.SaveToBinaryFile()
     End Sub
 
-    Private Sub spSkp_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles spSKP.SplitterMoved
+    Private Sub spSKP_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles spSKP.SplitterMoved
         Settings.Instance.pnlSKPWidth = pnlSKP.Width
         Settings.SaveToBinaryFile()
     End Sub

@@ -25,9 +25,9 @@ Partial Class frmMain
     Friend WithEvents txtTotal As System.Windows.Forms.TextBox
     Friend WithEvents lblTotal1 As System.Windows.Forms.Label
     Friend WithEvents pnlMultiSetRest As System.Windows.Forms.Panel
-    Friend WithEvents lbllMultiSetRest As System.Windows.Forms.Label
+    Friend WithEvents lblMultiSetRest As System.Windows.Forms.Label
     Friend WithEvents txtMultiSetRest1 As System.Windows.Forms.TextBox
-    Friend WithEvents lbllMultiSetRest1 As System.Windows.Forms.Label
+    Friend WithEvents lblMultiSetRest1 As System.Windows.Forms.Label
     Friend WithEvents txtMultiSetRest2 As System.Windows.Forms.TextBox
     Friend WithEvents pnlSetRest As System.Windows.Forms.Panel
     Friend WithEvents lblSetRest As System.Windows.Forms.Label
@@ -44,7 +44,7 @@ Partial Class frmMain
     Friend WithEvents txtStartTime1 As System.Windows.Forms.TextBox
     Friend WithEvents lblStartTime1 As System.Windows.Forms.Label
     Friend WithEvents txtStartTime2 As System.Windows.Forms.TextBox
-    Friend WithEvents ｐｎｌNumber As System.Windows.Forms.Panel
+    Friend WithEvents pnlNumber As System.Windows.Forms.Panel
     Friend WithEvents lblNumber As System.Windows.Forms.Label
     Friend WithEvents udNumber As System.Windows.Forms.NumericUpDown
     Friend WithEvents pnlDate As System.Windows.Forms.Panel

@@ -20,13 +20,13 @@ Partial Public Class frmMain
         SetViewText()
         Dim intTemp As Integer = tcView.SelectedIndex
         With CType(tcView.TabPages.Item(intTemp).Controls.Item(0), DataGridViewMain)
-            Dim blMDIChlid As Boolean = .ChangeFlag
+            Dim blChangeFlag As Boolean = .ChangeFlag
             ' Clearing and restoring the selection fires SelectedIndexChanged again, so the panels
             ' and menu checks reload under the new settings. The modified flag is saved first and
             ' put back afterwards, so changing settings alone never marks the menu as unsaved.
             tcView.SelectedIndex = -1
             tcView.SelectedIndex = intTemp
-            .ChangeFlag = blMDIChlid
+            .ChangeFlag = blChangeFlag
         End With
     End Sub
 #Region " 表示メニュー "
@@ -64,9 +64,9 @@ Partial Public Class frmMain
             End If
             ' The left and right buttons switch between the member and memo panels, so they appear
             ' only when both are on.
-            lblLeftButton.Visible = Convert.ToBoolean(.ViewMember And .ViewMemo)
+            lblLeftButton.Visible = .ViewMember And .ViewMemo
             lblRightButton.Visible = lblLeftButton.Visible
-            pnlMember.Visible = Convert.ToBoolean(.ViewMember Or .ViewMemo)
+            pnlMember.Visible = .ViewMember Or .ViewMemo
             If Not lblLeftButton.Visible And pnlMember.Visible Then
                 ' When only one view is on and the label names the hidden one, the panel is
                 ' switched to the visible one.
@@ -110,7 +110,7 @@ Partial Public Class frmMain
     End Sub
 #End Region
 #Region " コンテキストメニュー "
-    Private Sub cmsMemu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsMenu.Opening
+    Private Sub cmsMenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsMenu.Opening
         With CType(tcView.SelectedTab.Controls.Item(0), DataGridViewMain)
             .Select()
             Dim point As Point = .PointToClient(MousePosition)
@@ -177,8 +177,7 @@ Partial Public Class frmMain
         cmsiFileDelete.Enabled = lbFile.SelectedIndex <> -1
         cmsiFileMove.Enabled = lbFile.SelectedIndex <> -1
         cmsiFileMove.DropDownItems.Clear()
-        Dim c As Integer, intTemp As Integer = cbFolder.Items.Count - 1
-        For c = 0 To intTemp
+        For c As Integer = 0 To cbFolder.Items.Count - 1
             cmsiFileMove.DropDownItems.Add(cbFolder.Items(c))
             ' The list is rebuilt on every opening, so index c matches the item just added. The
             ' current folder is disabled, since moving a file into it would do nothing.
@@ -342,7 +341,7 @@ Partial Public Class frmMain
         With lblCloseButton2.PointToClient(Cursor.Position)
             ' If the pointer has left the tabs onto the hover close button itself, the button
             ' stays visible so it can be clicked.
-            lblCloseButton2.Visible = Not Convert.ToBoolean(.X < 0 Or .X > lblCloseButton2.Width Or _
+            lblCloseButton2.Visible = Not (.X < 0 Or .X > lblCloseButton2.Width Or _
                 .Y < 0 Or .Y > lblCloseButton2.Height)
         End With
     End Sub
@@ -500,7 +499,7 @@ Partial Public Class frmMain
             .Tag = .Text
         End With
     End Sub
-    Private Sub txtStartTime_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartTime1.Validating, txtStartTime2.Validating, txtSetRest1.Validating, txtSetRest2.Validating, txtMultiSetRest1.Validating, txtMultiSetRest2.Validating
+    Private Sub TextBox_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartTime1.Validating, txtStartTime2.Validating, txtSetRest1.Validating, txtSetRest2.Validating, txtMultiSetRest1.Validating, txtMultiSetRest2.Validating
         With CType(sender, TextBox)
             If .Text = .Tag Then Exit Sub
             ' All six fields are checked together. The start fields are read as hours and minutes,
