@@ -140,7 +140,7 @@ Partial Public Class frmMain
             ' and blue for Saturday, as set in SetdgvCalendar.
             dgvCalendar.Rows(row).Cells(col).Style.ForeColor = Nothing
 
-            Dim IsHoliday As Boolean = GetHolidayName(dt)
+            Dim IsHoliday As Boolean = IsHolidayDate(dt)
             If IsHoliday Then
                 If Weekday(dt, Microsoft.VisualBasic.FirstDayOfWeek.Sunday) = vbSunday Then holiday = True
 
@@ -166,7 +166,7 @@ Partial Public Class frmMain
             ' excluded. The check is also skipped when that cell is already red.
             If IsHoliday AndAlso SelectCol <> 0 AndAlso SelectRow > 0 AndAlso dgvCalendar.Rows(SelectRow).Cells(SelectCol).Style.ForeColor <> Color.Red Then
                 Dim SelectDt As Date = dt.AddDays(-2)
-                IsHoliday = GetHolidayName(SelectDt)
+                IsHoliday = IsHolidayDate(SelectDt)
                 If IsHoliday Then dgvCalendar.Rows(SelectRow).Cells(SelectCol).Style.ForeColor = Color.Red
             End If
             dt = dt.AddDays(1)

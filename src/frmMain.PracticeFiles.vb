@@ -355,35 +355,35 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Returns whether the date is a holiday, not a name.
     ''' </summary>
-    Private Function GetHolidayName(ByVal d As Date) As Boolean
+    Private Function IsHolidayDate(ByVal d As Date) As Boolean
 
-        Dim dateY As String = Format(d, "MM月dd日")
+        Dim strMonthDay As String = Format(d, "MM月dd日")
         For i As Integer = 0 To strHoliday.Length - 1
-            If strHoliday(i).Contains(dateY) Then
+            If strHoliday(i).Contains(strMonthDay) Then
                 Return True
-            ElseIf strHoliday(i).Contains("第") And strHoliday(i).Contains(dateY.Substring(0, 3)) And Weekday(d) = 2 Then
+            ElseIf strHoliday(i).Contains("第") And strHoliday(i).Contains(strMonthDay.Substring(0, 3)) And Weekday(d) = 2 Then
                 ' Entries with 第 are expected as "MM月第N…", so the character at index 4 is the week
                 ' ordinal N. The branch runs only on a Monday (Weekday = 2) in that month.
                 Dim intX As Int32 = Convert.ToInt32(strHoliday(i).Substring(4, 1))        '第１～第５
-                Dim intY As Int32 = Convert.ToInt32(dateY.Substring(3, 2))                '○○月第○月曜日
+                Dim intY As Int32 = Convert.ToInt32(strMonthDay.Substring(3, 2))                '○○月第○月曜日
                 ' The Nth Monday falls on a day in (7(N-1), 7N]. For N = 2 that is days 8 to 14.
                 If intX * 7 >= intY And (intX - 1) * 7 < intY Then
                     Return True
                 End If
-            ElseIf strHoliday(i).Contains("春分日") And dateY.Contains("03月") Then
+            ElseIf strHoliday(i).Contains("春分日") And strMonthDay.Contains("03月") Then
                 Dim intValue As Int32
                 ' Spring equinox day in March: 20.8431 plus 0.242194 per year since 1980, minus
                 ' one day per four years. For 20 years after 1980: 20.8431 + 4.84388 - 5 = 20.69,
                 ' truncated to day 20.
                 intValue = CInt(Fix(20.8431 + 0.242194 * (d.Year - 1980) - Fix((d.Year - 1980) \ 4)))
-                If dateY = "03月" & Format(intValue, "00") & "日" Then
+                If strMonthDay = "03月" & Format(intValue, "00") & "日" Then
                     Return True
                 End If
-            ElseIf strHoliday(i).Contains("秋分日") And dateY.Contains("09月") Then
+            ElseIf strHoliday(i).Contains("秋分日") And strMonthDay.Contains("09月") Then
                 Dim intValue As Int32
                 ' Autumn equinox day in September, same approximation with base 23.2488.
                 intValue = CInt(Fix(23.2488 + 0.242194 * (d.Year - 1980) - Fix((d.Year - 1980) \ 4)))
-                If dateY = "09月" & Format(intValue, "00") & "日" Then
+                If strMonthDay = "09月" & Format(intValue, "00") & "日" Then
                     Return True
                 End If
             End If
